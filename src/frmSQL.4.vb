@@ -52,7 +52,7 @@ Partial Public Class frmSQL
         CmdUpDate.Visible = False
         PanValue.Visible = False
         mGridEvents = True
-        If ChkSelect.Checked = True And mode <> basOracle.eSQLMode.eOther And mode <> basOracle.eSQLMode.eDesc Then
+        If ChkSelect.Checked = True And mode <> basOracle.eSQLMode.eSelect And mode <> basOracle.eSQLMode.eDesc Then
             txt = "Select文以外は、実行できません."
             MsgBox(txt, MsgBoxStyle.Critical, "確認")
         Else
