@@ -1,6 +1,11 @@
 Imports Oracle.ManagedDataAccess.Client
 
 Public Class frmMDI
+    ''' <summary>BookMark の読込(eOraConnect = eGetSave.eGet)/保存(eNONE = eGetSave.eSave). pGetSaveBookMark へ渡す.</summary>
+    Public Enum eGetSaveBookMark
+        eOraConnect = basComm.eGetSave.eGet
+        eNONE = basComm.eGetSave.eSave
+    End Enum
     Private mRetval As Integer = 0
     Private mClicklstBookMark As Boolean = False
     Private mPrevLstBookMarkSelectItem As String = ""

@@ -2545,9 +2545,9 @@ Public Class frmTableInfo
             MsgBox(strMsg, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "確認")
         Finally
 
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objXlsBook)
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objXlsBooks)
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objXls)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objXlsBook) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objXlsBook)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objXlsBooks) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objXlsBooks)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objXls) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objXls)
 
             objXlsBook = Nothing
             objXlsBooks = Nothing
