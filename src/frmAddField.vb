@@ -1226,7 +1226,7 @@ Public Class frmAddField
             MsgBox(strMsg2, MsgBoxStyle.Information, "確認")
 
             LogTablConn = New OracleConnection
-            pRetVal = pOraConnect(CmbOwner.Text, TxtPassWord.Text, pDataSource, pSysDba, LogTablConn, strMsg2)
+            pRetVal = pODPOraConnect(CmbOwner.Text, TxtPassWord.Text, pDataSource, pSysDba, LogTablConn, strMsg2)
             If pRetVal = eRetCode.ok Then
                 For i1 = 0 To UBound(strLogTableAll)
                     '▲select,insert,update,deleteの使用権限を与える

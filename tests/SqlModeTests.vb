@@ -12,8 +12,8 @@ Public Class SqlModeTests
     <InlineData("grant select on emp to hist", basOracle.eSQLMode.eOther)>
     <InlineData("desc emp", basOracle.eSQLMode.eDesc)>
     <InlineData("create table t (a number)", basOracle.eSQLMode.eOther)>
-    Public Sub StatementKinds(sql As String, expected As basOracle.eSQLMode)
-        Assert.Equal(expected, basOracle.pChkSQLtoSelect(sql))
+    Public Sub StatementKinds(sql As String, expected As Integer)
+        Assert.Equal(expected, CInt(basOracle.pChkSQLtoSelect(sql)))
     End Sub
 
 End Class
