@@ -31,7 +31,7 @@ CREATE TABLE IF NOT EXISTS sys.plsql_units (
 -- ALTER INDEX x [NO]MONITORING USAGE (client: SELECT sys.monitoring_usage('x', true|false)).
 CREATE TABLE IF NOT EXISTS sys.index_monitoring (idx oid PRIMARY KEY,
   start_monitoring timestamp(0) NOT NULL, end_monitoring timestamp(0), base bigint NOT NULL, used boolean);
--- Most sessions seen at once since the server started (V$LICENSE.SESSIONS_HIGHWATER).
+-- Most sessions seen at once since the server started, sampled as V$LICENSE is read (SESSIONS_HIGHWATER).
 CREATE TABLE IF NOT EXISTS sys.session_hw (started timestamptz PRIMARY KEY, hw bigint NOT NULL);
 
 -- Helpers: Oracle-cased name (PostgreSQL folds unquoted names to lower case), user schema test,
@@ -85,7 +85,7 @@ CREATE OR REPLACE FUNCTION sys._sqlarea() RETURNS TABLE(sql_id text, q text, usr
   reads numeric, gets numeric, nrows numeric, ela numeric, loaded timestamptz)
 LANGUAGE plpgsql STABLE SECURITY DEFINER AS $$
 DECLARE p boolean := current_setting('shared_preload_libraries') ~ 'pg_stat_statements'
-                     AND to_regclass('sys.pg_stat_statements') IS NOT NULL;
+                     AND to_regclass('sys.pg_stat_statements') IS NOT NULL; e bigint[];
 BEGIN
   IF p THEN
     RETURN QUERY SELECT s.queryid::text, s.query, s.userid, s.calls::numeric,
@@ -94,11 +94,12 @@ BEGIN
       s.rows::numeric, (s.total_exec_time * 1000)::numeric, i.stats_reset
       FROM sys.pg_stat_statements s, sys.pg_stat_statements_info i
      WHERE s.dbid = (SELECT oid FROM pg_database WHERE datname = current_database());
+    e := ARRAY(SELECT queryid FROM sys.pg_stat_statements);
   END IF;
   RETURN QUERY SELECT DISTINCT ON (1) coalesce(a.query_id::text, md5(a.query)), a.query, a.usesysid, 1::numeric,
       0::numeric, 0::numeric, 0::numeric, (extract(epoch FROM now() - a.query_start) * 1e6)::numeric, a.query_start
     FROM pg_stat_activity a WHERE a.datname = current_database() AND a.query <> '' AND a.state = 'active'
-     AND (NOT p OR a.query_id IS NULL OR a.query_id NOT IN (SELECT queryid FROM sys.pg_stat_statements));
+     AND (a.query_id IS NULL OR a.query_id <> ALL (coalesce(e, '{}')));
 END$$;
 CREATE OR REPLACE FUNCTION sys.monitoring_usage(index_name text, monitoring boolean) RETURNS void
 LANGUAGE plpgsql SECURITY DEFINER AS $$
@@ -161,21 +162,18 @@ DO $$BEGIN
 END$$;
 CREATE OR REPLACE FUNCTION sys.sys_context(namespace text, parameter text, length integer DEFAULT 256)
 RETURNS text LANGUAGE sql STABLE AS $$
-  SELECT left(CASE upper(parameter)
-    WHEN 'SESSION_USER' THEN sys._n(session_user) WHEN 'CURRENT_USER' THEN sys._n(current_user)
-    WHEN 'CURRENT_SCHEMA' THEN sys._n(current_schema) WHEN 'IP_ADDRESS' THEN host(inet_client_addr())
-    WHEN 'HOST' THEN coalesce(a.client_hostname, host(a.client_addr), sys._host())
-    WHEN 'TERMINAL' THEN coalesce(a.client_hostname, host(a.client_addr), sys._host())
-    WHEN 'MODULE' THEN a.application_name
-    WHEN 'DB_NAME' THEN current_database() WHEN 'INSTANCE_NAME' THEN current_database()
-    WHEN 'SERVICE_NAME' THEN current_database() WHEN 'SERVER_HOST' THEN sys._host()
-    WHEN 'SID' THEN pg_backend_pid()::text WHEN 'SESSIONID' THEN pg_backend_pid()::text
-    WHEN 'ISDBA' THEN CASE WHEN r.rolsuper THEN 'TRUE' ELSE 'FALSE' END END, length)
-  FROM sys._act() a, pg_roles r
+  SELECT left(CASE WHEN p IN ('SESSION_USER','CURRENT_USER') THEN sys._n(session_user)
+    WHEN p = 'CURRENT_SCHEMA' THEN sys._n(current_schema) WHEN p = 'IP_ADDRESS' THEN host(inet_client_addr())
+    WHEN p IN ('HOST','TERMINAL') THEN coalesce(a.client_hostname, host(a.client_addr), sys._host())
+    WHEN p = 'MODULE' THEN a.application_name WHEN p = 'SERVER_HOST' THEN sys._host()
+    WHEN p IN ('DB_NAME','INSTANCE_NAME','SERVICE_NAME') THEN current_database()
+    WHEN p IN ('SID','SESSIONID') THEN pg_backend_pid()::text
+    WHEN p = 'ISDBA' THEN upper(r.rolsuper::text) END, length)
+  FROM sys._act() a, pg_roles r, upper(parameter) p
   WHERE upper(namespace) = 'USERENV' AND a.pid = pg_backend_pid() AND r.rolname = session_user$$;
 
 -- Base views, one per family: DBA_x, ALL_x and USER_x are generated from sys._x below.
--- Hidden columns (_nsp schema, _oid table) drive ALL_x; USER_x keeps its owner's rows.
+-- ALL_x keeps the rows whose table (hidden _oid) the user holds a privilege on; USER_x its owner's rows.
 CREATE VIEW sys._tables AS
 SELECT sys._n(n.nspname) owner, sys._n(c.relname) table_name, sys._ts(c.reltablespace) tablespace_name,
   'VALID' status, 100 - coalesce((SELECT substring(o from 12)::int FROM unnest(c.reloptions) o
@@ -189,7 +187,7 @@ SELECT sys._n(n.nspname) owner, sys._n(c.relname) table_name, sys._ts(c.reltable
   greatest(pg_stat_get_last_analyze_time(c.oid), pg_stat_get_last_autoanalyze_time(c.oid))::timestamp(0) last_analyzed,
   CASE c.relkind WHEN 'p' THEN 'YES' ELSE 'NO' END partitioned,
   CASE c.relpersistence WHEN 't' THEN 'Y' ELSE 'N' END temporary, 'N' secondary, 'NO' nested,
-  n.oid _nsp, c.oid _oid
+  c.oid _oid
 FROM pg_class c JOIN pg_namespace n ON n.oid = c.relnamespace
 WHERE c.relkind IN ('r','p','f') AND sys._us(n.nspname);
 
@@ -204,7 +202,7 @@ SELECT sys._n(n.nspname) owner, sys._n(c.relname) table_name, sys._n(a.attname) 
   greatest(pg_stat_get_last_analyze_time(c.oid), pg_stat_get_last_autoanalyze_time(c.oid))::timestamp(0) last_analyzed,
   CASE WHEN y.data_type IN ('VARCHAR2','CHAR') THEN y.data_length ELSE 0 END char_length,
   CASE WHEN y.data_type IN ('VARCHAR2','CHAR') THEN 'B' END char_used,
-  n.oid _nsp, c.oid _oid, a.attnum _att,
+  c.oid _oid, a.attnum _att,
   CASE WHEN y.data_type IN ('VARCHAR2','CHAR') THEN format('%s(%s)', y.data_type, y.data_length)
     WHEN y.data_type IN ('NUMBER','FLOAT') AND y.data_precision IS NOT NULL
       THEN format('%s(%s)', y.data_type, concat_ws(',', y.data_precision, y.data_scale))
@@ -235,12 +233,12 @@ WHERE a.attnum > 0 AND NOT a.attisdropped AND c.relkind IN ('r','p','f','v','m')
 
 CREATE VIEW sys._tab_comments AS
 SELECT sys._n(n.nspname) owner, sys._n(c.relname) table_name, CASE WHEN c.relkind IN ('v','m') THEN 'VIEW' ELSE 'TABLE' END table_type,
-  obj_description(c.oid, 'pg_class') comments, n.oid _nsp, c.oid _oid
+  obj_description(c.oid, 'pg_class') comments, c.oid _oid
 FROM pg_class c JOIN pg_namespace n ON n.oid = c.relnamespace
 WHERE c.relkind IN ('r','p','f','v','m') AND sys._us(n.nspname);
 
 CREATE VIEW sys._col_comments AS
-SELECT owner, table_name, column_name, col_description(_oid, _att) comments, _nsp, _oid FROM sys._tab_columns;
+SELECT owner, table_name, column_name, col_description(_oid, _att) comments, _oid FROM sys._tab_columns;
 
 CREATE VIEW sys._constraints AS
 SELECT sys._n(n.nspname) owner, sys._n(k.conname) constraint_name, translate(k.contype, 'pufc', 'PURC') constraint_type,
@@ -253,7 +251,7 @@ SELECT sys._n(n.nspname) owner, sys._n(k.conname) constraint_name, translate(k.c
   CASE WHEN k.condeferred THEN 'DEFERRED' ELSE 'IMMEDIATE' END deferred,
   CASE WHEN k.convalidated THEN 'VALIDATED' ELSE 'NOT VALIDATED' END validated, 'USER NAME' generated,
   sys._ct(k.xmin) last_change, CASE WHEN i.oid IS NOT NULL THEN sys._n(n.nspname) END index_owner,
-  sys._n(i.relname) index_name, n.oid _nsp, c.oid _oid, k.conkey _key
+  sys._n(i.relname) index_name, c.oid _oid, k.conkey _key
 FROM pg_constraint k JOIN pg_class c ON c.oid = k.conrelid JOIN pg_namespace n ON n.oid = c.relnamespace
 LEFT JOIN pg_class i ON i.oid = k.conindid AND k.contype IN ('p','u')
 LEFT JOIN pg_constraint rk ON k.contype = 'f' AND rk.conrelid = k.confrelid AND rk.conindid = k.conindid AND rk.contype IN ('p','u')
@@ -261,7 +259,7 @@ LEFT JOIN pg_namespace rn ON rn.oid = rk.connamespace
 WHERE k.contype IN ('p','u','f','c') AND sys._us(n.nspname);
 
 CREATE VIEW sys._cons_columns AS
-SELECT k.owner, k.constraint_name, k.table_name, sys._n(a.attname) column_name, u.ord::numeric position, k._nsp, k._oid
+SELECT k.owner, k.constraint_name, k.table_name, sys._n(a.attname) column_name, u.ord::numeric position, k._oid
 FROM sys._constraints k CROSS JOIN LATERAL unnest(k._key) WITH ORDINALITY u(att, ord)
 JOIN pg_attribute a ON a.attrelid = k._oid AND a.attnum = u.att;
 
@@ -278,7 +276,7 @@ SELECT sys._n(n.nspname) owner, sys._n(i.relname) index_name,
   CASE WHEN i.reltuples >= 0 THEN i.reltuples::numeric END num_rows,
   greatest(pg_stat_get_last_analyze_time(t.oid), pg_stat_get_last_autoanalyze_time(t.oid))::timestamp(0) last_analyzed,
   CASE i.relkind WHEN 'I' THEN 'YES' ELSE 'NO' END partitioned, CASE i.relpersistence WHEN 't' THEN 'Y' ELSE 'N' END temporary,
-  'N' generated, 'VISIBLE' visibility, n.oid _nsp, t.oid _oid, i.oid _iid
+  'N' generated, 'VISIBLE' visibility, t.oid _oid, i.oid _iid
 FROM pg_index x JOIN pg_class i ON i.oid = x.indexrelid JOIN pg_class t ON t.oid = x.indrelid
 JOIN pg_namespace n ON n.oid = i.relnamespace JOIN pg_namespace tn ON tn.oid = t.relnamespace JOIN pg_am am ON am.oid = i.relam
 WHERE sys._us(n.nspname);
@@ -286,7 +284,7 @@ WHERE sys._us(n.nspname);
 CREATE VIEW sys._ind_columns AS
 SELECT ix.owner index_owner, ix.index_name, ix.table_owner, ix.table_name,
   CASE WHEN k.att > 0 THEN sys._n(a.attname) ELSE sys._ox(pg_get_indexdef(ix._iid, k.ord::int, true)) END column_name,
-  k.ord::numeric column_position, CASE WHEN k.opt & 1 = 1 THEN 'DESC' ELSE 'ASC' END descend, ix._nsp, ix._oid
+  k.ord::numeric column_position, CASE WHEN k.opt & 1 = 1 THEN 'DESC' ELSE 'ASC' END descend, ix._oid
 FROM sys._indexes ix JOIN pg_index x ON x.indexrelid = ix._iid
 CROSS JOIN LATERAL unnest(x.indkey::int2[], x.indoption::int2[]) WITH ORDINALITY k(att, opt, ord)
 LEFT JOIN pg_attribute a ON a.attrelid = x.indrelid AND a.attnum = k.att
@@ -299,19 +297,19 @@ SELECT sys._n(n.nspname) owner, sys._n(c.relname) object_name, NULL::text subobj
     WHEN 'i' THEN 'INDEX' WHEN 'I' THEN 'INDEX' ELSE 'TABLE' END object_type,
   sys._ct(c.xmin) created, sys._ct(c.xmin) last_ddl_time, to_char(sys._ct(c.xmin), 'YYYY-MM-DD:HH24:MI:SS') "timestamp",
   'VALID' status, CASE c.relpersistence WHEN 't' THEN 'Y' ELSE 'N' END temporary, 'N' generated, 'N' secondary,
-  n.oid _nsp, coalesce(x.indrelid, c.oid) _oid
+  coalesce(x.indrelid, c.oid) _oid
 FROM pg_class c JOIN pg_namespace n ON n.oid = c.relnamespace LEFT JOIN pg_index x ON x.indexrelid = c.oid
 WHERE c.relkind IN ('r','p','f','v','m','S','i','I') AND sys._us(n.nspname)
 UNION ALL
 SELECT owner, name, NULL, abs(hashtext(owner || '.' || name || '.' || type)), NULL, type, created, last_ddl_time,
-  to_char(last_ddl_time, 'YYYY-MM-DD:HH24:MI:SS'), 'VALID', 'N', 'N', 'N', NULL, NULL FROM sys.plsql_units
+  to_char(last_ddl_time, 'YYYY-MM-DD:HH24:MI:SS'), 'VALID', 'N', 'N', 'N', NULL FROM sys.plsql_units
 UNION ALL
 SELECT sys._n(pg_get_userbyid(srvowner)), sys._n(srvname), NULL, oid::int8, NULL, 'DATABASE LINK', sys._ct(xmin), sys._ct(xmin),
-  to_char(sys._ct(xmin), 'YYYY-MM-DD:HH24:MI:SS'), 'VALID', 'N', 'N', 'N', NULL, NULL FROM pg_foreign_server;
+  to_char(sys._ct(xmin), 'YYYY-MM-DD:HH24:MI:SS'), 'VALID', 'N', 'N', 'N', NULL FROM pg_foreign_server;
 
 CREATE VIEW sys._views AS
 SELECT sys._n(n.nspname) owner, sys._n(c.relname) view_name, length(v.text)::numeric text_length, v.text,
-  CASE WHEN pg_relation_is_updatable(c.oid, true) & 28 = 0 THEN 'Y' ELSE 'N' END read_only, n.oid _nsp, c.oid _oid
+  CASE WHEN pg_relation_is_updatable(c.oid, true) & 28 = 0 THEN 'Y' ELSE 'N' END read_only, c.oid _oid
 FROM pg_class c JOIN pg_namespace n ON n.oid = c.relnamespace
 CROSS JOIN LATERAL (SELECT rtrim(pg_get_viewdef(c.oid, true), ';') text) v
 WHERE c.relkind = 'v' AND sys._us(n.nspname);
@@ -328,7 +326,7 @@ SELECT u.owner, u.name trigger_name,
     'REFERENCING NEW AS NEW OLD AS OLD') referencing_names,
   substring(h from '(?i)\mwhen\s*\((.*)\)\s*$') when_clause, 'ENABLED' status,
   regexp_replace(h, '(?i)^\s*create\s+(or\s+replace\s+)?((no)?editionable\s+)?trigger\s+', '') description,
-  'PL/SQL' action_type, substring(u.source from length(h) + 1) trigger_body, NULL::oid _nsp, NULL::oid _oid
+  'PL/SQL' action_type, substring(u.source from length(h) + 1) trigger_body, NULL::oid _oid
 FROM sys.plsql_units u
 CROSS JOIN LATERAL (SELECT coalesce(substring(u.source from '(?is)^(.*?)\m(?:declare|begin|call|compound)\M'), u.source) h) p
 CROSS JOIN LATERAL regexp_match(p.h, '(?i)^\s*create\s+(?:or\s+replace\s+)?(?:(?:no)?editionable\s+)?trigger\s+\S+\s+'
@@ -342,27 +340,27 @@ SELECT sys._n(n.nspname) sequence_owner, sys._n(c.relname) sequence_name, s.seqm
   s.seqmax::numeric max_value, s.seqincrement::numeric increment_by, CASE WHEN s.seqcycle THEN 'Y' ELSE 'N' END cycle_flag,
   'N' order_flag, s.seqcache::numeric cache_size,
   coalesce(CASE WHEN has_sequence_privilege(c.oid, 'SELECT,USAGE') THEN pg_sequence_last_value(c.oid) + s.seqincrement END,
-    s.seqstart)::numeric last_number, n.oid _nsp, c.oid _oid
+    s.seqstart)::numeric last_number, c.oid _oid
 FROM pg_sequence s JOIN pg_class c ON c.oid = s.seqrelid JOIN pg_namespace n ON n.oid = c.relnamespace
 WHERE sys._us(n.nspname);
 
 -- The dictionary views reach every user through the search path: Oracle's public synonyms.
 CREATE VIEW sys._synonyms AS
 SELECT 'PUBLIC' owner, upper(relname) synonym_name, 'SYS' table_owner, upper(relname) table_name, NULL::text db_link,
-  NULL::oid _nsp, NULL::oid _oid
+  NULL::oid _oid
 FROM pg_class WHERE relnamespace = 'sys'::regnamespace AND relkind = 'v' AND relname !~ '^(_|pg_)';
 
 CREATE VIEW sys._db_links AS
 SELECT sys._n(pg_get_userbyid(s.srvowner)) owner, sys._n(s.srvname) db_link,
   (SELECT upper(substring(o from 6)) FROM unnest(m.umoptions) o WHERE o LIKE 'user=%') username,
-  array_to_string(s.srvoptions, ' ') host, sys._ct(s.xmin) created, NULL::oid _nsp, NULL::oid _oid
+  array_to_string(s.srvoptions, ' ') host, sys._ct(s.xmin) created, NULL::oid _oid
 FROM pg_foreign_server s LEFT JOIN pg_user_mapping m ON m.umserver = s.oid AND m.umuser = s.srvowner;
 
 CREATE VIEW sys._procedures AS
 SELECT u.owner, u.name object_name, p.sub procedure_name, abs(hashtext(u.owner || '.' || u.name || '.' || u.type))::numeric object_id,
   p.ord::numeric subprogram_id, NULL::text overload, u.type object_type, 'NO' aggregate, 'NO' pipelined, 'NO' parallel,
   'NO' interface, CASE WHEN u.source ~* '\mdeterministic\M' THEN 'YES' ELSE 'NO' END deterministic,
-  CASE WHEN u.source ~* '\mauthid\s+current_user\M' THEN 'CURRENT_USER' ELSE 'DEFINER' END authid, NULL::oid _nsp, NULL::oid _oid
+  CASE WHEN u.source ~* '\mauthid\s+current_user\M' THEN 'CURRENT_USER' ELSE 'DEFINER' END authid, NULL::oid _oid
 FROM sys.plsql_units u CROSS JOIN LATERAL (SELECT NULL sub, 0 ord UNION ALL
   SELECT sys._id(r.m[2]), r.ord FROM regexp_matches(u.source, '\m(procedure|function)\s+("[^"]+"|[\w$#]+)', 'gi') WITH ORDINALITY r(m, ord)
   WHERE u.type = 'PACKAGE') p
@@ -371,11 +369,11 @@ WHERE u.type <> 'PACKAGE BODY';
 -- Units are stored, never compiled, so no unit has compile errors.
 CREATE VIEW sys._errors AS
 SELECT owner, name, type, 0::numeric sequence, 0::numeric line, 0::numeric position, ''::text text,
-  'ERROR' attribute, 0::numeric message_number, NULL::oid _nsp, NULL::oid _oid FROM sys.plsql_units WHERE false;
+  'ERROR' attribute, 0::numeric message_number, NULL::oid _oid FROM sys.plsql_units WHERE false;
 
 CREATE VIEW sys._source AS
 SELECT u.owner, u.name, u.type, l.line::numeric line,
-  l.text || CASE WHEN l.line < cardinality(s.a) THEN E'\n' ELSE '' END text, NULL::oid _nsp, NULL::oid _oid
+  l.text || CASE WHEN l.line < cardinality(s.a) THEN E'\n' ELSE '' END text, NULL::oid _oid
 FROM sys.plsql_units u
 CROSS JOIN LATERAL (SELECT string_to_array(regexp_replace(replace(u.source, E'\r', ''),
   '^\s*create\s+(or\s+replace\s+)?((no)?editionable\s+)?', '', 'i'), E'\n') a) s
@@ -389,7 +387,7 @@ SELECT sys._n(n.nspname) owner, sys._n(c.relname) segment_name, NULL::text parti
   sys._ts(c.reltablespace) tablespace_name, coalesce(nullif(c.reltablespace, 0),
     (SELECT dattablespace FROM pg_database WHERE datname = current_database()))::int8::numeric header_file, b.bytes,
   trunc(b.bytes / z.bs) blocks, ceil(b.bytes / z.seg) extents, z.bs initial_extent, z.bs next_extent, 1::numeric min_extents,
-  floor(4294967295 * z.bs / z.seg) max_extents, NULL::numeric pct_increase, 'DEFAULT' buffer_pool, n.oid _nsp, c.oid _oid
+  floor(4294967295 * z.bs / z.seg) max_extents, NULL::numeric pct_increase, 'DEFAULT' buffer_pool, c.oid _oid
 FROM pg_class c JOIN pg_namespace n ON n.oid = c.relnamespace
 CROSS JOIN LATERAL (SELECT current_setting('block_size')::numeric bs, pg_size_bytes(current_setting('segment_size')) seg) z
 CROSS JOIN LATERAL (SELECT (pg_relation_size(c.oid) + pg_relation_size(c.oid, 'fsm') + pg_relation_size(c.oid, 'vm'))::numeric bytes) b
@@ -401,7 +399,7 @@ SELECT sys._n(r.rolname) username, (CASE WHEN r.rolsuper THEN 0 ELSE r.oid::int8
   NULL::timestamp lock_date, r.rolvaliduntil::timestamp(0) expiry_date, sys._ts(0) default_tablespace,
   sys._ts(0) temporary_tablespace, sys._ct(r.xmin) created, 'DEFAULT' profile,
   CASE WHEN r.rolpassword IS NULL THEN 'NONE' ELSE 'PASSWORD' END authentication_type,
-  CASE WHEN r.oid < 16384 THEN 'Y' ELSE 'N' END oracle_maintained, NULL::oid _nsp, NULL::oid _oid
+  CASE WHEN r.oid < 16384 THEN 'Y' ELSE 'N' END oracle_maintained, NULL::oid _oid
 FROM pg_authid r WHERE r.rolname !~ '^pg_';
 
 CREATE VIEW sys._tab_privs AS
@@ -409,7 +407,7 @@ SELECT CASE WHEN p.grantee = 0 THEN 'PUBLIC' ELSE sys._n(pg_get_userbyid(p.grant
   sys._n(c.relname) table_name, sys._n(pg_get_userbyid(p.grantor)) grantor, p.privilege_type privilege,
   CASE WHEN p.is_grantable THEN 'YES' ELSE 'NO' END grantable, 'NO' hierarchy,
   CASE c.relkind WHEN 'v' THEN 'VIEW' WHEN 'm' THEN 'MATERIALIZED VIEW' WHEN 'S' THEN 'SEQUENCE' ELSE 'TABLE' END type,
-  n.oid _nsp, c.oid _oid
+  c.oid _oid
 FROM pg_class c JOIN pg_namespace n ON n.oid = c.relnamespace CROSS JOIN LATERAL aclexplode(c.relacl) p
 WHERE p.grantee <> c.relowner AND c.relkind IN ('r','p','f','v','m','S') AND sys._us(n.nspname);
 
@@ -431,8 +429,8 @@ BEGIN
     EXECUTE format('CREATE VIEW sys.dba_%1$s AS SELECT %2$s FROM sys._%1$s;
       CREATE VIEW sys.all_%1$s AS SELECT %2$s FROM sys._%1$s WHERE %4$s;
       CREATE VIEW sys.user_%1$s AS SELECT %3$s FROM sys._%1$s WHERE %5$s', f.fam, c, u,
-      coalesce(f.apred, 'coalesce(has_schema_privilege(_nsp, ''USAGE''), true) AND (_oid IS NULL OR '
-        'has_table_privilege(_oid, ''SELECT,INSERT,UPDATE,DELETE,TRUNCATE,REFERENCES,TRIGGER''))'), f.upred);
+      coalesce(f.apred, '_oid IS NULL OR has_table_privilege(_oid, ''SELECT,INSERT,UPDATE,DELETE,TRUNCATE,REFERENCES,TRIGGER'')'),
+      f.upred);
   END LOOP;
 END$$;
 
@@ -496,7 +494,7 @@ SELECT row_number() OVER (ORDER BY p.name)::numeric num, p.name,
   CASE WHEN p.context IN ('user','superuser') THEN 'TRUE' ELSE 'FALSE' END isses_modifiable,
   CASE WHEN p.context IN ('user','superuser','sighup') THEN 'IMMEDIATE' WHEN p.context LIKE '%backend' THEN 'DEFERRED'
     ELSE 'FALSE' END issys_modifiable, p.short_desc description
-FROM (SELECT s.name, s.vartype, s.setting value, s.setting || coalesce(s.unit, '') display_value, s.source, s.context, s.short_desc
+FROM (SELECT lower(s.name) name, s.vartype, s.setting value, s.setting || coalesce(s.unit, '') display_value, s.source, s.context, s.short_desc
       FROM sys._settings() s
       UNION ALL
       SELECT a.o, s.vartype, v.b::text, v.b::text, s.source, s.context, s.short_desc

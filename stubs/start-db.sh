@@ -16,7 +16,7 @@ sql() { pg "$bin/psql" -h "$data" -p 1521 -X -q -v ON_ERROR_STOP=1 "$@"; }
 if [ ! -f "$data/PG_VERSION" ]; then
   mkdir -p "$data" && chown postgres: "$data" && chmod 700 "$data"
   pg "$bin/initdb" -D "$data" -U postgres -E UTF8 --locale=C.UTF-8 --auth-local=peer --auth-host=scram-sha-256 >/dev/null
-  printf "listen_addresses = '127.0.0.1'\nport = 1521\nunix_socket_directories = '%s'\nshared_preload_libraries = 'pg_stat_statements'\n" "$data" >>"$data/postgresql.conf"
+  printf "listen_addresses = '127.0.0.1'\nport = 1521\nunix_socket_directories = '%s'\nshared_preload_libraries = 'pg_stat_statements'\ntrack_commit_timestamp = on\n" "$data" >>"$data/postgresql.conf"
 fi
 pg "$bin/pg_ctl" -D "$data" status >/dev/null || pg "$bin/pg_ctl" -D "$data" -w -l "$data/server.log" start >/dev/null
 [ -n "$(sql -d postgres -tAc "SELECT 1 FROM pg_database WHERE datname = 'ORCL'")" ] || sql -d postgres -c 'CREATE DATABASE "ORCL"'
@@ -27,6 +27,7 @@ DO $$BEGIN
 END$$;
 CREATE SCHEMA IF NOT EXISTS scott AUTHORIZATION scott;
 CREATE SCHEMA IF NOT EXISTS hist AUTHORIZATION hist;
+GRANT USAGE ON SCHEMA scott, hist TO PUBLIC;
 ALTER DATABASE "ORCL" SET search_path = "$user", sys, public;
 SQL
 [ ! -f "$dir/oracle_dictionary.sql" ] || sql -d ORCL <"$dir/oracle_dictionary.sql"

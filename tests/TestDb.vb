@@ -1,0 +1,44 @@
+Imports Oracle.ManagedDataAccess.Client
+
+' The program keeps its connection and settings in module variables, so the tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>Shared by the tests: the stand-in server that stubs/start-db.sh starts, the program's own connection.</summary>
+Public Module TestDb
+
+    Public Const DataSource As String = "localhost:1521/ORCL"
+
+    ''' <summary>Logs on as SCOTT through basOracleTool.pOracleConnect, as the program does after its log-on screen.</summary>
+    Public Function Connect() As OracleConnection
+        Dim msg As String = ""
+        If basOracleTool.pOraConn IsNot Nothing AndAlso basOracle.pUser = "SCOTT" Then Return basOracleTool.pOraConn
+        basOracleTool.pOraConn = Nothing
+        basOracle.pDataSource = DataSource : basOracle.pUser = "SCOTT" : basOracle.pPass = "tiger" : basOracle.pSysDba = False
+        basOracleTool.pinfConn.Connect = DataSource : basOracleTool.pinfConn.User = "SCOTT" : basOracleTool.pinfConn.Password = "tiger"
+        Assert.Equal(basComm.eRetCode.ok, basOracleTool.pOracleConnect(msg))
+        Return basOracleTool.pOraConn
+    End Function
+
+    ''' <summary>Runs statements (DDL/DML) as SCOTT; errors are ignored where ignoreErrors (e.g. DROP of a missing table).</summary>
+    Public Sub Exec(ignoreErrors As Boolean, ParamArray sqls() As String)
+        Dim conn As OracleConnection = Connect()
+        For Each sql As String In sqls
+            Using cmd As New OracleCommand(sql, conn)
+                Try
+                    cmd.ExecuteNonQuery()
+                Catch ex As OracleException
+                    If Not ignoreErrors Then Throw
+                End Try
+            End Using
+        Next
+    End Sub
+
+    ''' <summary>First column of the first row of a query, or Nothing.</summary>
+    Public Function Scalar(sql As String) As Object
+        Using cmd As New OracleCommand(sql, Connect())
+            Dim v As Object = cmd.ExecuteScalar()
+            Return If(IsDBNull(v), Nothing, v)
+        End Using
+    End Function
+
+End Module
