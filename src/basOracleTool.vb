@@ -811,7 +811,7 @@ Module basOracleTool
         If bolPutExcel Then
             If wbolError = False Then
                 ' --- Excel 起動 
-                Process.Start(strFile)
+                pOpenExplorer(strFile)
             End If
         End If
 
@@ -950,7 +950,7 @@ Module basOracleTool
         '----------------------
         If wbolError = False Then
             ' --- Excel 起動 
-            Process.Start(strFile)
+            pOpenExplorer(strFile)
         End If
 
     End Sub

@@ -421,8 +421,8 @@ Public Class frmAddField
 
         For i1 = 0 To LstCreate.Items.Count - 1
             ' The script is only shown in the SQL window, not run here. Each table maps to
-            ' <owner>.LOG_<table>.
-            ExeSql = ExeSql & "DROP TABLE " & CmbOwner.Text & ".LOG_" & LstCreate.Items.Item(i1).ToString & ";" & vbCrLf
+            ' <owner>.LOG_<table>, or LOG_<table> with no owner.
+            ExeSql = ExeSql & "DROP TABLE " & If(IsNull(CmbOwner.Text, True), "", CmbOwner.Text & ".") & "LOG_" & LstCreate.Items.Item(i1).ToString & ";" & vbCrLf
         Next
 
         pOpenSQLWindows(ExeSql, Me, "", frmMDI.objMenuOptionSQLWindow.Checked, True, False, False, "")

@@ -42,12 +42,15 @@ Public Class frmMDI
     ''' the process exits. Any error is dropped so closing is never blocked.
     ''' </summary>
     Private Sub frmMDI_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Application.Exit raises this again (Mono has no re-entry guard): only the first pass runs.
+        If basOracleTool.pAppCloseing Then Exit Sub
         Try
             '終了処理
             ApplicationClosed()
             basCommForm.pGetSaveFormSetting(basComm.eGetSave.eSave, Me, True, False, True, False, False, False, False, False)
             GetSaveFormSetting(basComm.eGetSave.eSave)
-            Application.Exit()
+            ' Application.Exit raises FormClosing again; .NET ignores the nested call, Mono would recurse.
+            If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
         Catch ex As Exception
 
         End Try

@@ -480,15 +480,16 @@ L_DoubleClick_1:
     '------------------------------------------------------------------------------
     Sub objGrid_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles objGrid.UserDeletingRow
         Dim ans As MsgBoxResult
-        ' The default button is No, so Enter keeps the row. Yes calls CmdUpDate_Click to write
-        ' the changes to the database.
+        ' The default button is No, so Enter keeps the row. On Yes the grid removes the row and
+        ' objGrid_UserDeletedRow writes the changes to the database.
         ans = MsgBox("選択行を削除しますか?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "確認")
 
         If ans = MsgBoxResult.No Then
             e.Cancel = True
-        Else
-            CmdUpDate_Click(sender, e)
         End If
+    End Sub
+    Private Sub objGrid_UserDeletedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles objGrid.UserDeletedRow
+        CmdUpDate_Click(sender, e)
     End Sub
     '------------------------------------------------------------------------------
     '　機能：データグリッドのペイントイベント

@@ -52,7 +52,7 @@ Public Class frmSQLBookMark
 
         ' Newlines and tabs are encoded so each entry stays on one line and tabs inside the SQL
         ' are not read as field separators.
-        wkText = Replace(TxtSQL.Text, vbLf, "<CRLF>")
+        wkText = Replace(Replace(TxtSQL.Text, vbCrLf, vbLf), vbLf, "<CRLF>")
         wkText = Replace(wkText, vbTab, "<TAB>")
 
         ' Entry layout is name, comment and encoded SQL, separated by tabs.

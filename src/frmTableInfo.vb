@@ -1213,7 +1213,7 @@ Public Class frmTableInfo
         Dim bolDrop As Boolean = False
         Dim bolType As eOracleDataType = eOracleDataType.eOther
 
-        If pChk_Folder(strPath) = eRetCode.ok Then strPath = pGetPath2DeskTop()
+        If pChk_Folder(strPath) = eRetCode.failed Then strPath = pGetPath2DeskTop()
 
         Select Case eAlt
             Case eAlterTable.eAdd
@@ -2019,7 +2019,8 @@ Public Class frmTableInfo
                 For ix = 0 To objGrid.RowCount - 1
                     strField = objGrid(0, ix).Value
 
-                    objGrid(1, ix).Style.BackColor = Color.White
+                    ' Under Mono the cells share the column template's style: each gets its own copy first.
+                    objGrid(1, ix).Style = New DataGridViewCellStyle(objGrid(1, ix).Style) With {.BackColor = Color.White}
 
                     For iy = 0 To intItem
                         If strField = strItem(iy) Then

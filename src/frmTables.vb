@@ -1735,6 +1735,10 @@ Partial Public Class frmTables
 
 			If intStart = -1 Then intStart = 0
 			mbolStop = False
+			' The data grid is filled on selection: show it and let the selected table load again with intNum rows.
+			frmTableInfo.ChkData.Checked = True
+			mPrevSelectTable = ""
+			LstTables.SelectedIndex = -1
 
 			For intLoop = intStart To LstTables.Items.Count - 1
 				Dim strFile As String

@@ -93,7 +93,7 @@ Namespace Oracle.ManagedDataAccess.Client
                 c = c.Substring(0, m.Index) & c.Substring(m.Index + m.Length, e - m.Index - m.Length) & c.Substring(e + 1)
                 m = Regex.Match(c, TB, RO)
             Loop
-            Return Restore(OuterJoin(c), lits, False)
+            Return Restore(OuterJoin(SubqueryAlias(c)), lits, False)
         End Function
 
         ''' <summary>
@@ -150,6 +150,23 @@ Namespace Oracle.ManagedDataAccess.Client
                 If s(i) = ")"c Then lv -= 1 : If lv = 0 Then Return i
             Next
             Return -1
+        End Function
+
+        ''' <summary>
+        ''' "FROM|JOIN (SELECT ...)" without an alias gets one (q1, q2 ...): PostgreSQL wants it, Oracle does not.
+        ''' </summary>
+        Private Shared Function SubqueryAlias(c As String) As String
+            Dim rx As New Regex("\b(?:FROM|JOIN)\s*\((?=\s*SELECT\b)", RO), n As Integer = 0
+            Dim m As Match = rx.Match(c)
+            Do While m.Success
+                Dim e As Integer = Close(c, m.Index + m.Length - 1)
+                If e < 0 Then Exit Do
+                If Not Regex.IsMatch(c.Substring(e + 1), "^\s*(?!(?:WHERE|GROUP|ORDER|HAVING|UNION|INTERSECT|MINUS|EXCEPT|CONNECT|START|ON|JOIN|LEFT|RIGHT|INNER|FULL|CROSS|NATURAL|FETCH|OFFSET|LIMIT|FOR)\b)[\w$#" & ChrW(1) & "]", RO) Then
+                    n += 1 : c = c.Insert(e + 1, " q" & n)
+                End If
+                m = rx.Match(c, m.Index + m.Length)
+            Loop
+            Return c
         End Function
 
         ''' <summary>

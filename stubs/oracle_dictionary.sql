@@ -394,7 +394,7 @@ CROSS JOIN LATERAL (SELECT (pg_relation_size(c.oid) + pg_relation_size(c.oid, 'f
 WHERE c.relkind IN ('r','m','t','i') AND c.relpersistence <> 't';
 
 CREATE VIEW sys._users AS
-SELECT sys._n(r.rolname) username, (CASE WHEN r.rolsuper THEN 0 ELSE r.oid::int8 END)::numeric user_id,
+SELECT sys._n(r.rolname) username, (CASE WHEN r.rolsuper THEN 0 ELSE r.oid::int8 END)::numeric user_id, NULL::text password,
   CASE WHEN NOT r.rolcanlogin THEN 'LOCKED' WHEN r.rolvaliduntil < now() THEN 'EXPIRED' ELSE 'OPEN' END account_status,
   NULL::timestamp lock_date, r.rolvaliduntil::timestamp(0) expiry_date, sys._ts(0) default_tablespace,
   sys._ts(0) temporary_tablespace, sys._ct(r.xmin) created, 'DEFAULT' profile,
@@ -638,6 +638,20 @@ FROM sys._wal() w;
 
 GRANT SELECT ON ALL TABLES IN SCHEMA sys TO PUBLIC;
 GRANT INSERT, UPDATE, DELETE ON sys.plsql_units TO PUBLIC;
+
+-- As in Oracle, a table made in a user's schema belongs to that user, whoever makes it.
+CREATE OR REPLACE FUNCTION sys._own() RETURNS event_trigger LANGUAGE plpgsql SECURITY DEFINER AS $$
+DECLARE r record;
+BEGIN
+  FOR r IN SELECT c.oid::regclass t, n.nspowner o FROM pg_event_trigger_ddl_commands() d
+      JOIN pg_class c ON c.oid = d.objid JOIN pg_namespace n ON n.oid = c.relnamespace
+      WHERE d.classid = 'pg_class'::regclass AND c.relkind IN ('r','p') AND c.relowner <> n.nspowner
+        AND n.nspname = pg_get_userbyid(n.nspowner) LOOP
+    EXECUTE format('ALTER TABLE %s OWNER TO %I', r.t, pg_get_userbyid(r.o));
+  END LOOP;
+END$$;
+DROP EVENT TRIGGER IF EXISTS _own;
+CREATE EVENT TRIGGER _own ON ddl_command_end WHEN TAG IN ('CREATE TABLE', 'CREATE TABLE AS') EXECUTE FUNCTION sys._own();
 
 -- DBMS_METADATA.GET_DDL(object_type, name [, schema]): the object's DDL as Oracle writes it.
 CREATE OR REPLACE FUNCTION dbms_metadata.get_ddl(object_type text, name text, schema text DEFAULT NULL)

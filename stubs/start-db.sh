@@ -28,6 +28,7 @@ END$$;
 CREATE SCHEMA IF NOT EXISTS scott AUTHORIZATION scott;
 CREATE SCHEMA IF NOT EXISTS hist AUTHORIZATION hist;
 GRANT USAGE ON SCHEMA scott, hist TO PUBLIC;
+GRANT hist TO scott;
 ALTER DATABASE "ORCL" SET search_path = "$user", sys, public;
 SQL
 [ ! -f "$dir/oracle_dictionary.sql" ] || sql -d ORCL <"$dir/oracle_dictionary.sql"
