@@ -344,8 +344,8 @@ Public Class frmSetting
         Dim strPath As String = pGetPath2Setting()
 
         Dim strFolder As String = ""
-        ' This throws if the settings folder is missing. The Catch below reports the error as a
-        ' message.
+        ' This is outside the Try and throws if the settings folder is missing; logging on creates
+        ' it, and this window opens only after logging on.
         Dim strDirs() As String = IO.Directory.GetDirectories(strPath)
         Dim strCompDirs() As String = Nothing
         Dim strCheckPath As String = ""

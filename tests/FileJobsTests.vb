@@ -40,6 +40,15 @@ Public Class FileJobsTests
         Return texts
     End Function
 
+    ''' <summary>Logs on as frmTables does (once: each log-off and log-on carries the SQL windows over), then refreshes
+    ''' the table list.</summary>
+    Private Shared Function LogOn() As frmTables
+        Dim t As frmTables = F.frmTables
+        If Not (t.Visible AndAlso t.CmdLogOff.Enabled AndAlso t.TxtUser.Text = "SCOTT" AndAlso t.TxtConn.Text = TestDb.DataSource) Then Return TablesJobsTests.LogOn()
+        t.CmdRefresh.PerformClick()
+        Return t
+    End Function
+
     Private Shared Function Shown(Of T As Form)(frm As T) As T
         frm.Show()
         Application.DoEvents()
@@ -66,7 +75,7 @@ Public Class FileJobsTests
     <InlineData("d", "1000", "1001", "最大1000まで指定できます.")>
     <InlineData("d", "5000", "200", "")>
     Public Sub SettingsRefuseOrSave(strPath As String, strMaxRec As String, strSample As String, strMsg As String)
-        TablesJobsTests.LogOn()
+        LogOn()
         Dim keep As basOracleTool.pinfSetting = basOracleTool.pinfSys
         Try
             Dim s As frmSetting = Shown(New frmSetting)
@@ -86,7 +95,7 @@ Public Class FileJobsTests
     ''' <summary>Cleaning the settings folder deletes the folders of connections not in the saved list.</summary>
     <Fact>
     Public Sub CleanSettingsFolderDeletesUnlistedOnes()
-        TablesJobsTests.LogOn()
+        LogOn()
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", mDir)
         Dim item As String = TestDb.DataSource & vbTab & "SCOTT"
         F.frmTables.lstDb.Items.Add(item)
@@ -109,13 +118,14 @@ Public Class FileJobsTests
     <Fact>
     Public Sub ManagementTableSqlImportAndExcel()
         TestDb.Exec(True, "DROP TABLE ZZ_TABLEINFO_")
-        TablesJobsTests.LogOn()
+        LogOn()
         Try
             Dim s As frmSetting = Shown(New frmSetting)
             Answer(AddressOf s.CmdCreateTableInfo.PerformClick)
             Dim w As frmSQL = Application.OpenForms.OfType(Of frmSQL)().Last()
             w.ChkSelect.Checked = False
             Answer(AddressOf w.CmdExecute.PerformClick)
+            w.Close()
             Assert.Equal("商品", TestDb.Scalar("SELECT JPN_NAME FROM ZZ_TABLEINFO_ WHERE TABLE_NAME = 'T7_ITEM'"))
 
             Dim strFile As String = Path.Combine(basOracleTool.pGetPath2ConnectUser(TestDb.DataSource, "SCOTT"), "kanri_table.txt")
@@ -139,7 +149,7 @@ Public Class FileJobsTests
     ''' selected one too), then the Excel variant stopped after the first table, its .xlsx holding data and columns.</summary>
     <Fact>
     Public Sub BulkExportFromSelectedTableDown()
-        Dim t As frmTables = TablesJobsTests.LogOn()
+        Dim t As frmTables = LogOn()
         SetOutputFolder()
         Dim data As String = Path.Combine(mDir, "Data")
         TablesJobsTests.PickTable(t, "T7_ITEM")
@@ -152,12 +162,13 @@ Public Class FileJobsTests
 
         Directory.Delete(data, True)
         TablesJobsTests.PickTable(t, "T7_ITEM")
-        F.frmMDI.objProgressBar.Value = 0
-        Using stopper As New Timer With {.Interval = 1}
-            AddHandler stopper.Tick, Sub() If F.frmMDI.objProgressBar.Value > 0 Then t.CmdStop.PerformClick()
-            stopper.Start()
+        Dim stopper As EventHandler = Sub() If t.CmdStop.Visible AndAlso t.LstTables.SelectedIndex > -1 Then t.CmdStop.PerformClick()
+        AddHandler t.LstTables.SelectedIndexChanged, stopper
+        Try
             Assert.Empty(Answer(AddressOf t.objMenuTableDataPut100.PerformClick))
-        End Using
+        Finally
+            RemoveHandler t.LstTables.SelectedIndexChanged, stopper
+        End Try
         Dim xlsx As String = File.ReadAllText(Directory.GetFiles(data).Single())
         Assert.Matches("^SCOTT\.T7_ITEM_.*\.xlsx$", Path.GetFileName(Directory.GetFiles(data).Single()))
         Assert.StartsWith("[data_T7_ITEM]" & vbLf & "ITEM_ID" & vbTab & "ITEM_NAME" & vbTab & "PRICE" & vbLf & "1" & vbTab & "item.1", xlsx.Replace(vbCr, ""))
@@ -170,7 +181,7 @@ Public Class FileJobsTests
     ''' <summary>The ER sheet of table info: a box headed with the table name and its columns, saved as .xlsx.</summary>
     <Fact>
     Public Sub ErSheetOfTableInfo()
-        Dim t As frmTables = TablesJobsTests.LogOn()
+        Dim t As frmTables = LogOn()
         SetOutputFolder()
         TablesJobsTests.PickTable(t, "T7_ITEM").CmdExcelER.PerformClick()
         Dim text As String = File.ReadAllText(Directory.GetFiles(mDir, "T7_ITEM_*.xlsx").Single())
@@ -186,7 +197,7 @@ Public Class FileJobsTests
     <InlineData(2, False, True, False, "^\d{12}/TABLE_T7_ITEM\.sql$")>
     <InlineData(0, False, False, True, "")>
     Public Sub SourceOutput(intDate As Integer, bolTypeFolder As Boolean, bolHeader As Boolean, bolStop As Boolean, strPattern As String)
-        TablesJobsTests.LogOn()
+        LogOn()
         Dim f As frmSourcePut = Shown(New frmSourcePut)
         f.TxtPathPut.Text = mDir
         Dim opts() As RadioButton = {f.OptPathNONE, f.OptPathYMD, f.OptPathYMDTIME}
@@ -195,11 +206,8 @@ Public Class FileJobsTests
             c.Checked = c Is f.ChkObjectTable OrElse c Is f.ChkObjectIndex
         Next
         f.ChkObectPath.Checked = bolTypeFolder : f.ChkFileHader.Checked = bolHeader
-        Using stopper As New Timer With {.Interval = 1}
-            AddHandler stopper.Tick, Sub() If bolStop Then f.CmdStop.PerformClick()
-            stopper.Start()
-            f.CmdStart.PerformClick()
-        End Using
+        AddHandler f.lstLog.SelectedIndexChanged, Sub() If bolStop Then f.CmdStop.PerformClick()
+        f.CmdStart.PerformClick()
         Dim log As List(Of String) = TablesJobsTests.Items(f.lstLog)
         Dim files() As String = Directory.GetFiles(mDir, "*T7_ITEM*.sql", SearchOption.AllDirectories)
         Assert.Equal("---処理開始---", log(0))
@@ -221,7 +229,7 @@ Public Class FileJobsTests
     <InlineData(True, "a.sql,sub/b.sql")>
     <InlineData(False, "a.sql")>
     Public Sub DdlFileBatch(bolSub As Boolean, strFound As String)
-        TablesJobsTests.LogOn()
+        LogOn()
         Directory.CreateDirectory(Path.Combine(mDir, "sub"))
         Directory.CreateDirectory(Path.Combine(mDir, "zTempFiles_"))
         File.WriteAllText(Path.Combine(mDir, "a.sql"), "create table t7_x (a number);" & vbCrLf & vbCrLf, SJIS)
@@ -255,7 +263,7 @@ Public Class FileJobsTests
     <InlineData(1, "owner=SCOTT")>
     <InlineData(2, "tablespaces=(PG_DEFAULT )")>
     Public Sub ExportDefinition(intMode As Integer, strMode As String)
-        Dim t As frmTables = TablesJobsTests.LogOn()
+        Dim t As frmTables = LogOn()
         Dim f As frmIMPEXP = Shown(New frmIMPEXP)
         Assert.Contains("HIST", f.CmbOwner.Items.Cast(Of String)())
         Assert.Equal("SCOTT", f.CmbUser.Text)
