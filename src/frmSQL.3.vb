@@ -635,7 +635,7 @@ Partial Public Class frmSQL
                                 If strSQL.Length = 0 Then
                                     strSQL.Append(strSqlLine)
                                 Else
-                                    strSQL.Append(vbCrLf & strSqlLine)
+                                    strSQL.Append(vbLf & strSqlLine)
                                 End If
                             End If
                         Loop While strSqlLine Is Nothing = False

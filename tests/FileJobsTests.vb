@@ -6,10 +6,12 @@ Imports System.Text.RegularExpressions
 ''' <summary>Jobs 8 (bulk export, ER sheet), 16 (settings), 21 (DDL file batch), 22 (source output), 23 (export
 ''' definition) and 24 (About, Help, exit) through the program's own forms, logged on as frmTables does.</summary>
 Public Class FileJobsTests
+    Implements IDisposable
 
     Private Shared ReadOnly F As veldeVex.My.MyProject.MyForms = veldeVex.My.MyProject.Forms
     Private Shared ReadOnly SJIS As Encoding = Encoding.GetEncoding(932)
     Private ReadOnly mDir As String = Path.Combine(Path.GetTempPath(), "t7out_" & Guid.NewGuid().ToString("N").Substring(0, 6))
+    Private mKeep As basOracleTool.pinfSetting
 
     Public Sub New()
         TestDb.Exec(True, "DROP TABLE T7_A", "DROP TABLE T7_ITEM", "DROP TABLE T7_NOTE")
@@ -20,6 +22,15 @@ Public Class FileJobsTests
                     "CREATE TABLE T7_NOTE (NOTE_ID NUMBER(4), BODY VARCHAR2(100))",
                     "INSERT INTO T7_NOTE VALUES (1, 'hello')", "INSERT INTO T7_NOTE VALUES (2, NULL)")
         Directory.CreateDirectory(mDir)
+        basOracleTool.pGetSaveSystemSetting(TestDb.DataSource, "SCOTT", basComm.eGetSave.eGet, mKeep)
+    End Sub
+
+    ''' <summary>Puts the saved settings back, drops the tables and removes the files.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        basOracleTool.pGetSaveSystemSetting(TestDb.DataSource, "SCOTT", basComm.eGetSave.eSave, mKeep)
+        basOracleTool.pinfSys = mKeep
+        TestDb.Exec(True, "DROP TABLE T7_A", "DROP TABLE T7_ITEM", "DROP TABLE T7_NOTE")
+        Directory.Delete(mDir, True)
     End Sub
 
     ''' <summary>Runs act, answering each dialog it opens with reply; returns their texts (a message box's message,
@@ -40,8 +51,8 @@ Public Class FileJobsTests
         Return texts
     End Function
 
-    ''' <summary>Logs on as frmTables does (once: each log-off and log-on carries the SQL windows over), then refreshes
-    ''' the table list.</summary>
+    ''' <summary>Logs on as frmTables does unless already logged on (each log-off saves the SQL windows and the next
+    ''' log-on reopens them), then refreshes the table list.</summary>
     Private Shared Function LogOn() As frmTables
         Dim t As frmTables = F.frmTables
         If Not (t.Visible AndAlso t.CmdLogOff.Enabled AndAlso t.TxtUser.Text = "SCOTT" AndAlso t.TxtConn.Text = TestDb.DataSource) Then Return TablesJobsTests.LogOn()
@@ -76,26 +87,21 @@ Public Class FileJobsTests
     <InlineData("d", "5000", "200", "")>
     Public Sub SettingsRefuseOrSave(strPath As String, strMaxRec As String, strSample As String, strMsg As String)
         LogOn()
-        Dim keep As basOracleTool.pinfSetting = basOracleTool.pinfSys
-        Try
-            Dim s As frmSetting = Shown(New frmSetting)
-            s.TxtPathPut.Text = If(strPath = "", "", mDir) : s.TxtMaxRec.Text = strMaxRec : s.TxtSampleRowNum.Text = strSample : s.TxtTimeOut.Text = "500"
-            Assert.Equal(If(strMsg = "", {}, {strMsg}), Answer(AddressOf s.CmdUpDate.PerformClick))
-            Assert.Equal(strMsg <> "", s.Visible)
-            s.Close()
-            s = Shown(New frmSetting)
-            Assert.Equal(strMsg = "", s.TxtPathPut.Text = mDir AndAlso s.TxtMaxRec.Text = "5000" AndAlso s.TxtSampleRowNum.Text = "200" AndAlso s.TxtTimeOut.Text = "120")
-            s.Close()
-        Finally
-            basOracleTool.pGetSaveSystemSetting(TestDb.DataSource, "SCOTT", basComm.eGetSave.eSave, keep)
-            basOracleTool.pinfSys = keep
-        End Try
+        Dim s As frmSetting = Shown(New frmSetting)
+        s.TxtPathPut.Text = If(strPath = "", "", mDir) : s.TxtMaxRec.Text = strMaxRec : s.TxtSampleRowNum.Text = strSample : s.TxtTimeOut.Text = "500"
+        Assert.Equal(If(strMsg = "", {}, {strMsg}), Answer(AddressOf s.CmdUpDate.PerformClick))
+        Assert.Equal(strMsg <> "", s.Visible)
+        s.Close()
+        s = Shown(New frmSetting)
+        Assert.Equal(strMsg = "", s.TxtPathPut.Text = mDir AndAlso s.TxtMaxRec.Text = "5000" AndAlso s.TxtSampleRowNum.Text = "200" AndAlso s.TxtTimeOut.Text = "120")
+        s.Close()
     End Sub
 
     ''' <summary>Cleaning the settings folder deletes the folders of connections not in the saved list.</summary>
     <Fact>
     Public Sub CleanSettingsFolderDeletesUnlistedOnes()
         LogOn()
+        Dim strConfig As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", mDir)
         Dim item As String = TestDb.DataSource & vbTab & "SCOTT"
         F.frmTables.lstDb.Items.Add(item)
@@ -109,7 +115,7 @@ Public Class FileJobsTests
             Assert.False(Directory.Exists(gone))
         Finally
             F.frmTables.lstDb.Items.Remove(item)
-            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Nothing)
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", strConfig)
         End Try
     End Sub
 

@@ -106,7 +106,7 @@ Public Class TablesJobsTests
         Assert.Empty(t.LstTables.Items)
 
         basOracleTool.pGetSaveOraUserList(basComm.eGetSave.eSave, TestDb.DataSource, {"HIST   " & vbTab & "OPEN"})
-        t.TxtConn.Text = "" : t.TxtUser.Text = "" : t.TxtPass.Text = ""
+        t.TxtConn.Text = "" : t.TxtUser.Text = "" : t.TxtPass.Text = "" : t.lstDb.SelectedIndex = -1
         t.CmdLoginList.PerformClick()
         t.lstDb.SelectedIndex = Items(t.lstDb).FindIndex(Function(s) s.StartsWith(TestDb.DataSource & vbTab & "SCOTT" & vbTab))
         Assert.Equal({TestDb.DataSource, "SCOTT", "tiger"}, {t.TxtConn.Text, t.TxtUser.Text, t.TxtPass.Text})
