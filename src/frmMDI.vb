@@ -49,8 +49,7 @@ Public Class frmMDI
             ApplicationClosed()
             basCommForm.pGetSaveFormSetting(basComm.eGetSave.eSave, Me, True, False, True, False, False, False, False, False)
             GetSaveFormSetting(basComm.eGetSave.eSave)
-            ' Application.Exit raises FormClosing again; .NET ignores the nested call, Mono would recurse.
-            If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
+            Application.Exit()
         Catch ex As Exception
 
         End Try

@@ -244,9 +244,12 @@ Public Class ObjectJobsTests
         f.objGrid.CurrentCell = f.objGrid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(c).Value) = value).Cells(0)
     End Sub
 
-    ''' <summary>The text of the SQL window opened last.</summary>
+    ''' <summary>The text of the SQL window opened last (the highest number in its title); closes the SQL windows.</summary>
     Private Shared Function LastSqlWindow() As String
-        Return Application.OpenForms.OfType(Of frmSQL)().Last().TxtSQL.Text
+        Dim w As frmSQL() = Application.OpenForms.OfType(Of frmSQL)().OrderBy(Function(x) x.Text).ToArray()
+        Dim text As String = w.Last().TxtSQL.Text
+        For Each x As frmSQL In w : x.Close() : Next
+        Return text
     End Function
 
 End Class

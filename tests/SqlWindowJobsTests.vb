@@ -235,11 +235,7 @@ Public Class SqlWindowJobsTests
         TestDb.Exec(False, "update T5_EMP set NAME = '山田' where ID = 3")
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "T5_out")
         If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)
-        ' The program opens each file with xdg-open: a no-op one keeps viewer windows off the test display.
-        Dim bin As String = IO.Directory.CreateDirectory(IO.Path.Combine(dir, "bin")).FullName, path As String = Environment.GetEnvironmentVariable("PATH")
-        IO.File.WriteAllText(IO.Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf)
-        Diagnostics.Process.Start("chmod", "+x " & IO.Path.Combine(bin, "xdg-open")).WaitForExit()
-        Environment.SetEnvironmentVariable("PATH", bin & ":" & path)
+        IO.Directory.CreateDirectory(dir)
         Dim inf As New basOracleTool.pinfSetting
         basOracleTool.pGetSaveSystemSetting(TestDb.DataSource, "SCOTT", basComm.eGetSave.eGet, inf)
         inf.PathPut = dir
@@ -252,7 +248,6 @@ Public Class SqlWindowJobsTests
         IO.File.Delete(IO.Path.Combine(dir, "temptemp.csv"))
         Answering(DialogResult.OK, Sub() f.CmdExcel2.PerformClick())
         Assert.Equal({"ID,1,2,3", "NAME,ann,bob,山田"}, IO.File.ReadAllLines(IO.Path.Combine(dir, "temptemp.csv"), SJis).Select(Function(l) l.Replace("""", "")))
-        Environment.SetEnvironmentVariable("PATH", path)
         f.Close()
     End Sub
 

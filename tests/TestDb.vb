@@ -8,6 +8,14 @@ Public Module TestDb
 
     Public Const DataSource As String = "localhost:1521/ORCL"
 
+    ''' <summary>The program opens each file it writes with xdg-open: a no-op one keeps viewers off the test display.</summary>
+    Sub New()
+        Dim bin As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "veldeVexTestBin")).FullName
+        IO.File.WriteAllText(IO.Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & IO.Path.Combine(bin, "xdg-open")).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & Environment.GetEnvironmentVariable("PATH"))
+    End Sub
+
     ''' <summary>Logs on as SCOTT through basOracleTool.pOracleConnect, as the program does after its log-on screen.</summary>
     Public Function Connect() As OracleConnection
         Dim msg As String = ""
