@@ -128,7 +128,7 @@ Public Class FileJobsTests
         Try
             Dim s As frmSetting = Shown(New frmSetting)
             Answer(AddressOf s.CmdCreateTableInfo.PerformClick)
-            Dim w As frmSQL = Application.OpenForms.OfType(Of frmSQL)().Last()
+            Dim w As frmSQL = TestDb.NewestSqlWindow()
             w.ChkSelect.Checked = False
             Answer(AddressOf w.CmdExecute.PerformClick)
             w.Close()

@@ -79,9 +79,9 @@ Public Class ObjectJobsTests
             f.pExecute(basOracleTool.pMSG_USERS)
             Pick(f, "USERNAME", "SCOTT")
             f.objMenuUserLock.PerformClick()
-            Assert.Contains("ALTER USER SCOTT ACCOUNT LOCK;", LastSqlWindow())
+            Assert.Contains("ALTER USER SCOTT ACCOUNT LOCK;", TestDb.NewestSqlWindow().TxtSQL.Text)
             f.objMenuUserUnLock.PerformClick()
-            Assert.Contains("ALTER USER SCOTT ACCOUNT UNLOCK;", LastSqlWindow())
+            Assert.Contains("ALTER USER SCOTT ACCOUNT UNLOCK;", TestDb.NewestSqlWindow().TxtSQL.Text)
             f.CmdSave.PerformClick()
             Dim saved() As String = Nothing
             basOracleTool.pGetSaveOraUserList(basComm.eGetSave.eGet, basOracleTool.pinfConn.Connect, saved)
@@ -176,7 +176,7 @@ Public Class ObjectJobsTests
         Try
             For Each st In {(mdi.objMenuOptionIndexMonOn, "YES"), (mdi.objMenuOptionIndexMonOff, "NO")}
                 Answered(Sub() st.Item1.PerformClick())
-                Assert.StartsWith("SELECT * FROM V$OBJECT_USAGE", LastSqlWindow())
+                Assert.StartsWith("SELECT * FROM V$OBJECT_USAGE", TestDb.NewestSqlWindow().TxtSQL.Text)
                 f.pExecute("-IndexMonitor")
                 Pick(f, "INDEX_NAME", "T6_EMP_PKEY")
                 Assert.Equal(st.Item2, f.objGrid.CurrentRow.Cells("MONITORING").Value)
@@ -207,7 +207,7 @@ Public Class ObjectJobsTests
     <Fact>
     Public Sub AllTableStatisticsScript()
         veldeVex.My.MyProject.Forms.frmMDI.objMenuOptionTableInfo.PerformClick()
-        Dim sql As String = LastSqlWindow()
+        Dim sql As String = TestDb.NewestSqlWindow().TxtSQL.Text
         Assert.StartsWith("--テーブル統計情報の収集", sql)
         Assert.Contains("ANALYZE TABLE ""T6_EMP"" COMPUTE STATISTICS;", sql)
     End Sub
@@ -244,12 +244,5 @@ Public Class ObjectJobsTests
         f.objGrid.CurrentCell = f.objGrid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(c).Value) = value).Cells(0)
     End Sub
 
-    ''' <summary>The text of the SQL window opened last (the highest number in its title); closes the SQL windows.</summary>
-    Private Shared Function LastSqlWindow() As String
-        Dim w As frmSQL() = Application.OpenForms.OfType(Of frmSQL)().OrderBy(Function(x) x.Text).ToArray()
-        Dim text As String = w.Last().TxtSQL.Text
-        For Each x As frmSQL In w : x.Close() : Next
-        Return text
-    End Function
 
 End Class

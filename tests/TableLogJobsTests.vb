@@ -38,12 +38,6 @@ Public Class TableLogJobsTests
         Return String.Join(vbLf, f.LstLog.Items.Cast(Of String))
     End Function
 
-    Private Shared Function SqlWindowText() As String
-        Dim w As frmSQL = veldeVex.My.MyProject.Forms.frmMDI.MdiChildren.OfType(Of frmSQL).Last()
-        SqlWindowText = w.TxtSQL.Text
-        w.Close()
-    End Function
-
     Private Shared Function Count(sql As String) As Integer
         Return CInt(TestDb.Scalar(sql))
     End Function
@@ -107,7 +101,7 @@ Public Class TableLogJobsTests
         Pick(f, "T9_HT")
         f.CmdDropHisTable.PerformClick()
         Dim drop As String = If(owner = "", "", owner & ".") & "LOG_T9_HT"
-        Assert.Contains("DROP TABLE " & drop & ";", SqlWindowText())
+        Assert.Contains("DROP TABLE " & drop & ";", TestDb.NewestSqlWindow().TxtSQL.Text)
         f.Close()
         TestDb.Exec(False, "DROP TABLE " & drop)
         TestDb.Exec(True, "DROP TABLE T9_HT")
@@ -119,7 +113,7 @@ Public Class TableLogJobsTests
         f.CmdGetHisTriggerNO.PerformClick()
         Pick(f, "T9_HG")
         f.CmdCreateHisTrigger.PerformClick()
-        Assert.Contains("Select * From USER_ERRORS", SqlWindowText())
+        Assert.Contains("Select * From USER_ERRORS", TestDb.NewestSqlWindow().TxtSQL.Text)
         Assert.Equal("INSERT OR UPDATE OR DELETE", TestDb.Scalar("SELECT TRIGGERING_EVENT FROM USER_TRIGGERS WHERE TRIGGER_NAME = 'TRG_HIS_T9_HG' AND TABLE_NAME = 'T9_HG'"))
         Dim ddl As String = TestDb.Scalar("SELECT DBMS_METADATA.GET_DDL('TRIGGER', 'TRG_HIS_T9_HG') FROM DUAL")
         Assert.Contains("INSERT INTO SCOTT.LOG_T9_HG (ID,NAME," & String.Join(",", LogCols.Take(6)) & ",CREATE_RECORD_MODE)" & vbLf &

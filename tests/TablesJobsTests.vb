@@ -51,7 +51,7 @@ Public Class TablesJobsTests
 
     ''' <summary>Text of the SQL window a button or menu of table info opened last.</summary>
     Friend Shared Function LastSql() As String
-        Return Application.OpenForms.OfType(Of frmSQL).Last().TxtSQL.Text
+        Return TestDb.NewestSqlWindow().TxtSQL.Text
     End Function
 
     Private Shared Sub HistExec(ParamArray sqls() As String)

@@ -41,6 +41,11 @@ Public Module TestDb
         Next
     End Sub
 
+    ''' <summary>The SQL window opened last (the highest window number in its Tag), MDI child or not.</summary>
+    Public Function NewestSqlWindow() As frmSQL
+        Return Application.OpenForms.OfType(Of frmSQL)().OrderBy(Function(x) Val(Text.RegularExpressions.Regex.Match(CStr(x.Tag) & "", "\d+").Value)).Last()
+    End Function
+
     ''' <summary>First column of the first row of a query, or Nothing.</summary>
     Public Function Scalar(sql As String) As Object
         Using cmd As New OracleCommand(sql, Connect())
