@@ -26,7 +26,7 @@ Public Module basComm
     '----------------------------------------------------------------------------
     '　機能：Nothing / DBNull (bolEmpty=True なら "" も) を判定する.
     '----------------------------------------------------------------------------
-    Public Function IsNull(obj As Object, Optional bolEmpty As Boolean = False) As Boolean
+    Public Function IsNull(obj As Object, Optional bolEmpty As Boolean = True) As Boolean
         If obj Is Nothing OrElse Convert.IsDBNull(obj) Then Return True
         Return bolEmpty AndAlso Convert.ToString(obj).Length = 0
     End Function
@@ -38,7 +38,7 @@ Public Module basComm
     '----------------------------------------------------------------------------
     Public Function pIn2String(obj As Object, Optional bolTrim As Boolean = False, Optional strDefault As String = "",
                                Optional bolEmptyDefault As Boolean = False) As String
-        If IsNull(obj) Then Return strDefault
+        If IsNull(obj, False) Then Return strDefault
         Dim s As String = Convert.ToString(obj)
         If bolTrim Then s = s.Trim
         Return If(bolEmptyDefault AndAlso s.Length = 0, strDefault, s)

@@ -89,7 +89,7 @@ Public Class frmSetting
 
         myFolder = pOpenFolderDialog("フォルダを選択して下さい.", "", False)
         ' If IsNull reports no folder chosen, the current path is left as it is.
-        If IsNull(myFolder, True) = True Then
+        If IsNull(myFolder) = True Then
             '処理中止
             Exit Sub
         End If
@@ -313,7 +313,7 @@ Public Class frmSetting
         ' is shown.
         ChkForm = eRetCode.ok
         '出力先フォルダの必須チェック
-        If IsNull(Me.TxtPathPut.Text, True) = True Then
+        If IsNull(Me.TxtPathPut.Text) = True Then
             Ctl = Me.TxtPathPut
             strMsg = "データ出力先フォルダが未設定です."
         ElseIf IsNumeric(Me.TxtMaxRec.Text) = False Then
@@ -344,8 +344,8 @@ Public Class frmSetting
         Dim strPath As String = pGetPath2Setting()
 
         Dim strFolder As String = ""
-        ' This is outside the Try and throws if the settings folder is missing; logging on creates
-        ' it, and this window opens only after logging on.
+        ' This throws if the settings folder is missing. The Catch below reports the error as a
+        ' message.
         Dim strDirs() As String = IO.Directory.GetDirectories(strPath)
         Dim strCompDirs() As String = Nothing
         Dim strCheckPath As String = ""

@@ -170,6 +170,7 @@ Public Class ObjectJobsTests
     ''' <summary>Option menu index monitoring on, then off: each opens the V$OBJECT_USAGE query; the usage view follows the state.</summary>
     <Fact>
     Public Sub IndexMonitoringOnAndOff()
+        TablesJobsTests.LogOn()
         Dim mdi As frmMDI = veldeVex.My.MyProject.Forms.frmMDI
         Dim f As New frmObject
         f.Show()
@@ -206,6 +207,7 @@ Public Class ObjectJobsTests
     ''' <summary>All-table statistics: an ANALYZE line per user table in a new SQL window.</summary>
     <Fact>
     Public Sub AllTableStatisticsScript()
+        TablesJobsTests.LogOn()
         veldeVex.My.MyProject.Forms.frmMDI.objMenuOptionTableInfo.PerformClick()
         Dim sql As String = TestDb.NewestSqlWindow().TxtSQL.Text
         Assert.StartsWith("--テーブル統計情報の収集", sql)

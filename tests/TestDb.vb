@@ -19,7 +19,7 @@ Public Module TestDb
     ''' <summary>Logs on as SCOTT through basOracleTool.pOracleConnect, as the program does after its log-on screen.</summary>
     Public Function Connect() As OracleConnection
         Dim msg As String = ""
-        If basOracleTool.pOraConn IsNot Nothing AndAlso basOracle.pUser = "SCOTT" Then Return basOracleTool.pOraConn
+        If basOracleTool.pOraConn IsNot Nothing AndAlso basOracleTool.pOraConn.State = ConnectionState.Open AndAlso basOracle.pUser = "SCOTT" Then Return basOracleTool.pOraConn
         basOracleTool.pOraConn = Nothing
         basOracle.pDataSource = DataSource : basOracle.pUser = "SCOTT" : basOracle.pPass = "tiger" : basOracle.pSysDba = False
         basOracleTool.pinfConn.Connect = DataSource : basOracleTool.pinfConn.User = "SCOTT" : basOracleTool.pinfConn.Password = "tiger"
