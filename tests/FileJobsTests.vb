@@ -33,23 +33,6 @@ Public Class FileJobsTests
         Directory.Delete(mDir, True)
     End Sub
 
-    ''' <summary>Runs act, answering each dialog it opens with reply; returns their texts (a message box's message,
-    ''' else the texts of the dialog's controls).</summary>
-    Private Shared Function Answer(act As Action, Optional reply As DialogResult = DialogResult.Yes) As List(Of String)
-        Dim texts As New List(Of String)
-        Using t As New Timer With {.Interval = 50}
-            AddHandler t.Tick, Sub()
-                                   For Each m As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.DialogResult = DialogResult.None).ToList()
-                                       Dim fi As FieldInfo = m.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                       texts.Add(If(fi Is Nothing, String.Join("|", m.Controls.Cast(Of Control)().Select(Function(c) c.Text)), CStr(fi.GetValue(m))))
-                                       m.DialogResult = reply
-                                   Next
-                               End Sub
-            t.Start()
-            act()
-        End Using
-        Return texts
-    End Function
 
     ''' <summary>Logs on as frmTables does unless already logged on (each log-off saves the SQL windows and the next
     ''' log-on reopens them), then refreshes the table list.</summary>

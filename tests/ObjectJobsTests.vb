@@ -104,11 +104,11 @@ Public Class ObjectJobsTests
         Try
             f.pExecute(basOracleTool.pMSG_SESSION)
             Pick(f, "SID", sid)
-            Assert.Equal(2, Answered(Sub() f.objMenuSessionDel.PerformClick()))
+            Assert.Equal(2, Answer(Sub() f.objMenuSessionDel.PerformClick()).Count)
             Assert.ThrowsAny(Of Exception)(Sub() cmd.ExecuteScalar())
             Assert.DoesNotContain(f.objGrid.Rows.Cast(Of DataGridViewRow)(), Function(r) CStr(r.Cells("SID").Value) = sid)
             Pick(f, "SID", own)
-            Assert.Equal(2, Answered(Sub() f.objMenuSessionDel.PerformClick()))
+            Assert.Equal(2, Answer(Sub() f.objMenuSessionDel.PerformClick()).Count)
             Assert.Equal(own, CStr(TestDb.Scalar("SELECT SYS_CONTEXT('USERENV','SID') FROM DUAL")))
         Finally
             f.Dispose()
@@ -132,7 +132,7 @@ Public Class ObjectJobsTests
             Pick(f, "TABLE_NAME", "T6_TMP")
             f.CmdClipbord.PerformClick()
             Assert.Equal(f.lblSQL.Text, Clipboard.GetText())
-            Answered(Sub() f.CmdExcel.PerformClick())
+            Answer(Sub() f.CmdExcel.PerformClick())
             Dim csv() As String = IO.File.ReadAllLines(IO.Path.Combine(dir, "TABLES.csv"), Text.Encoding.GetEncoding("Shift-JIS"))
             Assert.Equal(f.objGrid.RowCount + 1, csv.Length)
             Assert.Contains(csv, Function(l) l.StartsWith("T6_TMP,"))
@@ -160,7 +160,7 @@ Public Class ObjectJobsTests
             Assert.Contains(f.objGrid.Rows.Cast(Of DataGridViewRow)(), Function(r) CStr(r.Cells(0).Value) = "db_block_size" AndAlso CStr(r.Cells(1).Value) = "8192")
             Assert.Equal("No Archive Log Mode", f.lblArchiveLog.Text)
             IO.File.Delete(IO.Path.Combine(dir, "temporacleparam.csv"))
-            Answered(Sub() f.CmdExcel.PerformClick())
+            Answer(Sub() f.CmdExcel.PerformClick())
             Assert.Equal(f.objGrid.RowCount + 1, IO.File.ReadAllLines(IO.Path.Combine(dir, "temporacleparam.csv")).Length)
         Finally
             f.Dispose()
@@ -176,7 +176,7 @@ Public Class ObjectJobsTests
         f.Show()
         Try
             For Each st In {(mdi.objMenuOptionIndexMonOn, "YES"), (mdi.objMenuOptionIndexMonOff, "NO")}
-                Answered(Sub() st.Item1.PerformClick())
+                Answer(Sub() st.Item1.PerformClick())
                 Assert.StartsWith("SELECT * FROM V$OBJECT_USAGE", TestDb.NewestSqlWindow().TxtSQL.Text)
                 f.pExecute("-IndexMonitor")
                 Pick(f, "INDEX_NAME", "T6_EMP_PKEY")
@@ -225,20 +225,6 @@ Public Class ObjectJobsTests
         Return dir
     End Function
 
-    ''' <summary>Runs act, answering every message box it opens with Yes/OK; returns how many opened.</summary>
-    Private Shared Function Answered(act As Action) As Integer
-        Dim n As Integer = 0
-        Using t As New Timer With {.Interval = 100}
-            AddHandler t.Tick, Sub()
-                                   For Each m As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
-                                       n += 1 : m.DialogResult = DialogResult.Yes
-                                   Next
-                               End Sub
-            t.Start()
-            act()
-        End Using
-        Return n
-    End Function
 
     ''' <summary>Makes the row whose column (by header) holds value the current one.</summary>
     Private Shared Sub Pick(f As frmObject, column As String, value As String)

@@ -7,25 +7,6 @@ Public Class SqlWindowJobsTests
     Private Shared ReadOnly Property Frm As veldeVex.My.MyProject.MyForms = veldeVex.My.MyProject.Forms
     Private Shared ReadOnly SJis As Encoding = Encoding.GetEncoding("Shift-JIS")
 
-    ''' <summary>Runs act, answering every message box with ans; returns the messages shown.</summary>
-    Private Shared Function Answering(ans As DialogResult, act As Action) As List(Of String)
-        Dim shown As New List(Of String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                   If f.GetType().Name <> "MessageBoxForm" Then Continue For
-                                   shown.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                                   f.DialogResult = ans
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            act()
-        Finally
-            t.Stop()
-        End Try
-        Return shown
-    End Function
 
     ''' <summary>A SQL window as the program opens one (the SQL button), logged on as SCOTT.</summary>
     Private Shared Function OpenWindow(sql As String) As frmSQL
@@ -78,7 +59,7 @@ Public Class SqlWindowJobsTests
         TestDb.Exec(True, "drop table T5_DDL")
         Dim f As frmSQL = OpenWindow("")
         Dim batch As String = "create table T5_DDL (A number(3));" & vbLf & "insert into T5_DDL values (7);"
-        Dim msgs = Answering(DialogResult.OK, Sub() Run(f, batch))
+        Dim msgs = Answer(Sub() Run(f, batch), DialogResult.OK)
         Assert.Equal({"Select文以外は、実行できません."}, msgs)
         Assert.Equal(0L, CLng(TestDb.Scalar("select count(*) from user_tables where table_name = 'T5_DDL'")))
 
@@ -99,7 +80,7 @@ Public Class SqlWindowJobsTests
         MakeTable()
         Dim f As frmSQL = OpenWindow("")
         f.ChkSelect.Checked = False
-        Dim msgs = Answering(CType(answer, DialogResult), Sub() Run(f, "truncate table T5_EMP"))
+        Dim msgs = TestDb.Answer(Sub() Run(f, "truncate table T5_EMP"), CType(answer, DialogResult))
         Assert.Single(msgs)
         Assert.Equal(rowsLeft, CLng(TestDb.Scalar("select count(*) from T5_EMP")))
         f.Close()
@@ -133,7 +114,7 @@ Public Class SqlWindowJobsTests
         ' The grid's Delete key on Windows: UserDeletingRow, the row leaves the list, UserDeletedRow.
         Dim row As DataGridViewRow = f.objGrid.Rows(1)
         Dim raise = Sub(name As String, arg As Object) GetType(DataGridView).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.objGrid, {arg})
-        Assert.Single(Answering(DialogResult.Yes, Sub() raise("OnUserDeletingRow", New DataGridViewRowCancelEventArgs(row))))
+        Assert.Single(Answer(Sub() raise("OnUserDeletingRow", New DataGridViewRowCancelEventArgs(row)), DialogResult.Yes))
         f.BindingContext(f.objGrid.DataSource).RemoveAt(1)
         raise("OnUserDeletedRow", New DataGridViewRowEventArgs(row))
         Assert.Equal(0L, CLng(TestDb.Scalar("select count(*) from T5_EMP where ID = 2")))
@@ -243,10 +224,10 @@ Public Class SqlWindowJobsTests
         basOracleTool.pinfSys.bolPutExcelFile2Time = False
         Dim f As frmSQL = OpenWindow("")
         Run(f, "select ID, NAME from T5_EMP order by ID")
-        Answering(DialogResult.OK, Sub() f.CmdExcel.PerformClick())
+        Answer(Sub() f.CmdExcel.PerformClick(), DialogResult.OK)
         Assert.Equal({"""ID"",""NAME""", "1,ann", "2,bob", "3,山田"}, IO.File.ReadAllLines(IO.Path.Combine(dir, "temptemp.csv"), SJis))
         IO.File.Delete(IO.Path.Combine(dir, "temptemp.csv"))
-        Answering(DialogResult.OK, Sub() f.CmdExcel2.PerformClick())
+        Answer(Sub() f.CmdExcel2.PerformClick(), DialogResult.OK)
         Assert.Equal({"ID,1,2,3", "NAME,ann,bob,山田"}, IO.File.ReadAllLines(IO.Path.Combine(dir, "temptemp.csv"), SJis).Select(Function(l) l.Replace("""", "")))
         f.Close()
     End Sub
@@ -277,7 +258,7 @@ Public Class SqlWindowJobsTests
         hist.LstHistory.SelectedIndex = 0
         hist.objMenuDel.PerformClick()
         Assert.Equal(1, hist.LstHistory.Items.Count)
-        Answering(DialogResult.Yes, Sub() hist.objMenuDelAll.PerformClick())
+        Answer(Sub() hist.objMenuDelAll.PerformClick(), DialogResult.Yes)
         Assert.Equal(0, hist.LstHistory.Items.Count)
         hist.pGetSqlHistory()
         Assert.Equal(0, hist.LstHistory.Items.Count)
@@ -294,7 +275,7 @@ Public Class SqlWindowJobsTests
         Dim bm As frmSQLBookMark = Frm.frmSQLBookMark
         Assert.Equal({"mine", "note", "select 1" & vbLf & "from dual"}, {bm.TxtBookMark.Text, bm.TxtComment.Text, bm.TxtSQL.Text.Replace(vbCr, "")})
         bm.TxtBookMark.Text = ""
-        Assert.Equal({"登録名が未設定です."}, Answering(DialogResult.OK, Sub() bm.CmdUpDate.PerformClick()))
+        Assert.Equal({"登録名が未設定です."}, Answer(Sub() bm.CmdUpDate.PerformClick(), DialogResult.OK))
         bm.TxtBookMark.Text = "mine"
         bm.CmdUpDate.PerformClick()
         Dim entry As String = "mine" & vbTab & "note" & vbTab & "select 1<CRLF>from dual"

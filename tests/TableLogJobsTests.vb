@@ -27,11 +27,7 @@ Public Class TableLogJobsTests
 
     ''' <summary>Clicks a button whose handler shows a message box, and closes the box as a user presses OK.</summary>
     Private Shared Sub ClickThroughMsgBox(b As Button)
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList().ForEach(Sub(x) x.Close())
-        t.Start()
-        b.PerformClick()
-        t.Dispose()
+        Answer(AddressOf b.PerformClick, DialogResult.OK)
     End Sub
 
     Private Shared Function Log(f As frmAddField) As String

@@ -1,4 +1,5 @@
 Imports Oracle.ManagedDataAccess.Client
+Imports System.Reflection
 
 ' The program keeps its connection and settings in module variables, so the tests run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -43,7 +44,25 @@ Public Module TestDb
 
     ''' <summary>The SQL window opened last (the highest window number in its Tag), MDI child or not.</summary>
     Public Function NewestSqlWindow() As frmSQL
-        Return Application.OpenForms.OfType(Of frmSQL)().OrderBy(Function(x) Val(Text.RegularExpressions.Regex.Match(CStr(x.Tag) & "", "\d+").Value)).Last()
+        Return Application.OpenForms.OfType(Of frmSQL)().Union(veldeVex.My.MyProject.Forms.frmMDI.MdiChildren.OfType(Of frmSQL)()).OrderBy(Function(x) Val(Text.RegularExpressions.Regex.Match(CStr(x.Tag) & "", "\d+").Value)).Last()
+    End Function
+
+    ''' <summary>Runs act, answering each dialog it opens with reply; returns their texts (a message box's message,
+    ''' else the texts of the dialog's controls).</summary>
+    Public Function Answer(act As Action, Optional reply As DialogResult = DialogResult.Yes) As List(Of String)
+        Dim texts As New List(Of String)
+        Using t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   For Each m As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.DialogResult = DialogResult.None).ToList()
+                                       Dim fi As FieldInfo = m.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                       texts.Add(If(fi Is Nothing, String.Join("|", m.Controls.Cast(Of Control)().Select(Function(c) c.Text)), CStr(fi.GetValue(m))))
+                                       m.DialogResult = reply
+                                   Next
+                               End Sub
+            t.Start()
+            act()
+        End Using
+        Return texts
     End Function
 
     ''' <summary>First column of the first row of a query, or Nothing.</summary>
