@@ -428,7 +428,24 @@ Public Class frmAddField
         pOpenSQLWindows(ExeSql, Me, "", frmMDI.objMenuOptionSQLWindow.Checked, True, False, False, "")
     End Sub
     Private Sub CmdGetHisTriggerOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdGetHisTriggerOK.Click
+        Dim strMsg1 As String = "SysDbaでは処理できません。"
+        If pSysDba = True Then
+            MsgBox(strMsg1, MsgBoxStyle.Critical, "確認")
+            Exit Sub
+        End If
+        If IsNull(CmbOwner.Text, True) = False Then
+            pRetVal = pODPChkUserName(pOraConn, CmbOwner.Text, strMsg1)
+            If pRetVal = eRetCode.failed Then
+                MsgBox(strMsg1, MsgBoxStyle.Critical, "確認")
+                mbolGetTableList = False
+                Exit Sub
+            End If
+        End If
 
+        '処理中(True:処理中）
+        If mbolGetTableList = True Then Exit Sub
+        PanLog.Visible = False '処理Log の出力見
+        pRetVal = GetLogTable2ListBox(False, True)
     End Sub
 
     Private Sub CmdSQLTrigger_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSQLTrigger.Click
@@ -970,7 +987,7 @@ Public Class frmAddField
 
     ''' <summary>
     ''' bolNotCreate True lists source tables without a LOG_ table, or without a history trigger
-    ''' when bolChkTrigger is True. False lists tables whose LOG_ table exists.
+    ''' when bolChkTrigger is True. False lists tables whose LOG_ table (or history trigger) exists.
     ''' </summary>
     Private Function GetLogTable2ListBox(ByVal bolNotCreate As Boolean, Optional ByVal bolChkTrigger As Boolean = False) As eRetCode
         Dim strMsg2 As String = ""
@@ -1054,6 +1071,9 @@ Public Class frmAddField
                                 ' A failed check is read as "no history trigger yet", so the table
                                 ' is offered for trigger creation.
                                 If pRetVal = eRetCode.failed Then LstTables.Items.Add(strTable1(i1)) '2008.10.26
+                            Else
+                                pRetVal = pODPChkHisLogTrigger(pOraConn, "", strTable1(i1), strMsg2)
+                                If pRetVal = eRetCode.ok Then LstTables.Items.Add(strTable1(i1))
                             End If
                         End If
                     End If

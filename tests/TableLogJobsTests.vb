@@ -121,6 +121,20 @@ Public Class TableLogJobsTests
         TestDb.Exec(True, "DROP TRIGGER TRG_HIS_T9_HG", "DROP TABLE T9_HG")
     End Sub
 
+    <Fact>
+    Public Sub HistoryTriggerDefinedListShowsTheTablesWithOne()
+        TestDb.Exec(True, "DROP TRIGGER TRG_HIS_T9_H2", "DROP TABLE T9_H2")
+        TestDb.Exec(False, "CREATE TABLE T9_H2 (ID NUMBER(5))")
+        Dim f = Open("HIST", "hist", "T9_H1", "ID NUMBER(5)")
+        f.CmdGetHisTriggerNO.PerformClick()
+        Pick(f, "T9_H1") : Pick(f, "T9_H2")
+        f.CmdCreateHisTrigger.PerformClick()
+        f.CmdGetHisTriggerOK.PerformClick()
+        Assert.Equal({"T9_H1", "T9_H2"}, f.LstTables.Items.Cast(Of String))
+        f.Close()
+        TestDb.Exec(True, "DROP TRIGGER TRG_HIS_T9_H1", "DROP TRIGGER TRG_HIS_T9_H2", "DROP TABLE T9_H1", "DROP TABLE T9_H2")
+    End Sub
+
     ''' <summary>A table counts as complete with all twelve TRG_ columns (CREATE_RECORD_MODE is not needed); any one lists it as defined.</summary>
     <Theory>
     <InlineData(0, True, False)>
