@@ -441,6 +441,8 @@ Public Class frmSourcePut
                 objFile.WriteLine("CHK_SYNONYM:" & Me.ChkObjectSynonym.Checked.ToString)
                 objFile.WriteLine("CHK_CONSTRAINT:" & Me.ChkObjectConstraint.Checked.ToString)
                 objFile.WriteLine("CHK_DATABASELINK:" & Me.ChkObjectDataBaseLink.Checked.ToString)
+                objFile.WriteLine("CHK_PATHOBJECT:" & Me.ChkObectPath.Checked.ToString)
+                objFile.WriteLine("CHK_FILEHEADER:" & Me.ChkFileHader.Checked.ToString)
                 objFile.WriteLine("-----------------------------------")
             Catch ex As Exception
             Finally

@@ -212,6 +212,19 @@ Public Class FileJobsTests
         f.Close()
     End Sub
 
+    ''' <summary>Source output: the folder-per-type and file-name-header boxes, unticked, stay unticked when the window is
+    ''' closed and opened again.</summary>
+    <Fact>
+    Public Sub SourceOutputKeepsUntickedBoxes()
+        Dim f As frmSourcePut = Shown(New frmSourcePut)
+        f.ChkObectPath.Checked = False : f.ChkFileHader.Checked = False
+        f.Close()
+        f = Shown(New frmSourcePut)
+        Assert.False(f.ChkObectPath.Checked)
+        Assert.False(f.ChkFileHader.Checked)
+        f.Close()
+    End Sub
+
     ''' <summary>DDL file execution: the files of the extension (sub folders on or off, the work folder left out) are
     ''' listed; the SQL*Plus batch runs numbered copies (ended by "/" and exit) into one log; nothing is run.</summary>
     <Theory>
