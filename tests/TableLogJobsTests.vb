@@ -121,6 +121,7 @@ Public Class TableLogJobsTests
         TestDb.Exec(True, "DROP TRIGGER TRG_HIS_T9_HG", "DROP TABLE T9_HG")
     End Sub
 
+    ''' <summary>History triggers made for two tables: 定義済一覧取得 lists those two.</summary>
     <Fact>
     Public Sub HistoryTriggerDefinedListShowsTheTablesWithOne()
         TestDb.Exec(True, "DROP TRIGGER TRG_HIS_T9_H2", "DROP TABLE T9_H2")
