@@ -624,9 +624,21 @@ Public Class frmObject
 
         Dim intNo As Integer = 0
         Dim rInf As New minfSession
+        Dim strSql As String = ""
+        Dim strMsg As String = ""
 
-        Exit Function
-
+        For intNo = 0 To objGrid.RowCount - 1
+            If GridGetSessionInfo2Rec(intNo, rInf) = eRetCode.ok AndAlso rInf.strMachine = strMachine Then
+                strSql = "alter system kill session '" & rInf.strSId & "," & rInf.strSerial & "'"
+                pRetVal = pODPExecSql2DDL(strSql, pOraConn, 10000, strMsg, False, False, 0)
+                If pRetVal = eRetCode.failed Then MsgBox(strMsg, vbCritical, "確認")
+            End If
+        Next
+        strMsg = "セッション削除に成功しました."
+        strMsg &= vbCrLf & "セッション情報を再読込します."
+        MsgBox(strMsg, vbInformation, "確認")
+        '再描画
+        Call pExecute(lblObject.Text)
 
     End Function
 

@@ -116,6 +116,29 @@ Public Class ObjectJobsTests
         End Try
     End Sub
 
+    ''' <summary>Session view: deleting all sessions of the program's machine ends the others there; its own is refused and lives on.</summary>
+    <Fact>
+    Public Sub SessionViewKillsAllSessionsOfAMachineButItsOwn()
+        Dim others() As Oracle.ManagedDataAccess.Client.OracleConnection = Enumerable.Range(0, 2).Select(Function(i) New Oracle.ManagedDataAccess.Client.OracleConnection("Data Source=" & TestDb.DataSource & ";User Id=SCOTT;Password=tiger")).ToArray()
+        Array.ForEach(others, Sub(c) c.Open())
+        Dim own As String = CStr(TestDb.Scalar("SELECT SYS_CONTEXT('USERENV','SID') FROM DUAL"))
+        Dim f As New frmObject
+        f.Show()
+        Try
+            f.pExecute(basOracleTool.pMSG_SESSION)
+            Pick(f, "SID", own)
+            Dim texts As List(Of String) = Answer(Sub() f.objMenuSessionDelMachine.PerformClick())
+            Assert.Contains(texts, Function(t) t.Contains("ORA-00027"))
+            Assert.StartsWith("セッション削除に成功しました.", texts.Last())
+            Assert.All(others, Sub(c) Assert.ThrowsAny(Of Exception)(Function() New Oracle.ManagedDataAccess.Client.OracleCommand("SELECT 1 FROM DUAL", c).ExecuteScalar()))
+            Assert.Equal(own, CStr(TestDb.Scalar("SELECT SYS_CONTEXT('USERENV','SID') FROM DUAL")))
+            Assert.Equal(own, CStr(Assert.Single(f.objGrid.Rows.Cast(Of DataGridViewRow)(), Function(r) CStr(r.Cells("USERNAME").Value) = "SCOTT").Cells("SID").Value))
+        Finally
+            f.Dispose()
+            Array.ForEach(others, Sub(c) c.Dispose())
+        End Try
+    End Sub
+
     ''' <summary>Tables view: DDL of the selected table in frmDDL, refresh, the SQL to the clipboard, CSV export to the output folder.</summary>
     <Fact>
     Public Sub TablesViewDdlRefreshCopyAndCsv()
