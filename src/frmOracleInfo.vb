@@ -44,8 +44,8 @@ Public Class frmOracleInfo
         '----Set設定保存----
         pGetSaveFormSetting(eGetSave.eGet, Me, False, False, True, False, False, False, False, False)
 
-        ' Restores the unit option from this form's own settings file after the shared form
-        ' settings.
+        ' Restores the unit and tablespace options from this form's own settings file after the
+        ' shared form settings.
         Call GetSaveFormSetting(eGetSave.eGet)
 
         'Form 閉じるボタン除去
@@ -558,6 +558,8 @@ PROC_EXIT:
 
                                 If sKey = "FROM_CHKTANI:" Then
                                     ChkTani.Checked = bolVal
+                                ElseIf sKey = "FROM_TABLESPACE:" Then
+                                    ChkTb.Checked = bolVal
 
 
                                 Else

@@ -190,6 +190,22 @@ Public Class ObjectJobsTests
         End Try
     End Sub
 
+    ''' <summary>Server info: the tablespace switch, saved as the window closes with the program, is back when it opens again.</summary>
+    <Fact>
+    Public Sub ServerInfoKeepsTheTablespaceSwitch()
+        For Each v As Boolean In {True, False}
+            Dim f As New frmOracleInfo
+            f.Show()
+            f.ChkTb.Checked = v
+            GetType(Form).GetMethod("OnFormClosing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New FormClosingEventArgs(CloseReason.ApplicationExitCall, False)})
+            f.Dispose()
+            Dim g As New frmOracleInfo
+            g.Show()
+            Assert.Equal(v, g.ChkTb.Checked)
+            g.Dispose()
+        Next
+    End Sub
+
     ''' <summary>Option menu index monitoring on, then off: each opens the V$OBJECT_USAGE query; the usage view follows the state.</summary>
     <Fact>
     Public Sub IndexMonitoringOnAndOff()
