@@ -74,6 +74,30 @@ Namespace Oracle.ManagedDataAccess.Client
                 Dim s As String = m.Groups(1).Value
                 Return DoX(Raise(s & "=pg_backend_pid()", "0027", "cannot kill current session") & Raise("NOT pg_terminate_backend(" & s & ")", "0030", "User session ID does not exist."))
             End If
+            ' synonyms and database links are not resolved: they are kept in sys.synonyms, sys.db_links
+            Dim id As Func(Of Group, String) = Function(g) If(g.Success, "sys._id(" & Q(g.Value) & ")", "NULL")
+            m = Regex.Match(raw(c), "^CREATE\s+(?:OR\s+REPLACE\s+)?SYNONYM\s+(\S+)\s+FOR\s+([^\s@]+)(?:@(\S+))?$", RO)
+            If m.Success Then
+                Dim tOwner As String = Nothing, n As String = Unit(m.Groups(1).Value, o), tn As String = Unit(m.Groups(2).Value, tOwner)
+                Return "INSERT INTO sys.synonyms(owner,synonym_name,table_owner,table_name,db_link) VALUES (" & o & "," & Q(n) & "," & tOwner & "," & Q(tn) & "," & id(m.Groups(3)) &
+                    ") ON CONFLICT (owner,synonym_name) DO UPDATE SET table_owner=excluded.table_owner,table_name=excluded.table_name,db_link=excluded.db_link"
+            End If
+            m = Regex.Match(raw(c), "^CREATE\s+DATABASE\s+LINK\s+(\S+)(?:\s+CONNECT\s+TO\s+(\S+)\s+IDENTIFIED\s+BY\s+\S+)?(?:\s+USING\s+('(?:[^']|'')*'))?$", RO)
+            If m.Success Then
+                Return "INSERT INTO sys.db_links(owner,db_link,username,host) VALUES (upper(current_user)," & id(m.Groups(1)) & "," & id(m.Groups(2)) & "," & If(m.Groups(3).Success, m.Groups(3).Value, "NULL") & ")"
+            End If
+            m = Regex.Match(raw(c), "^DROP\s+SYNONYM\s+(\S+)(?:\s+FORCE)?$", RO)
+            If m.Success Then
+                Dim n As String = Unit(m.Groups(1).Value, o)
+                Return DoX("DELETE FROM sys.synonyms WHERE owner=" & o & " AND synonym_name=" & Q(n) & "; " & Raise("NOT FOUND", "1434", "private synonym to be dropped does not exist"))
+            End If
+            m = Regex.Match(raw(c), "^DROP\s+DATABASE\s+LINK\s+(\S+)$", RO)
+            If m.Success Then
+                Return DoX("DELETE FROM sys.db_links WHERE owner=upper(current_user) AND db_link=" & id(m.Groups(1)) & "; " & Raise("NOT FOUND", "2024", "database link not found"))
+            End If
+            ' ALTER INDEX x REBUILD [TABLESPACE t] → REINDEX [(TABLESPACE t)] INDEX x
+            m = Regex.Match(c, "^ALTER\s+INDEX\s+(\S+)\s+REBUILD(\s+TABLESPACE\s+\S+)?$", RO)
+            If m.Success Then c = "REINDEX " & If(m.Groups(2).Success, "(" & m.Groups(2).Value.Trim() & ") ", "") & "INDEX " & m.Groups(1).Value
             c = Regex.Replace(c, "^ANALYZE\s+TABLE\s+(\S+)\s+(?:COMPUTE|ESTIMATE)\s+STATISTICS\b.*$", "ANALYZE $1", RO)
             m = Regex.Match(c, "^(ALTER\s+USER\s+\S+)\s+ACCOUNT\s+(UN)?LOCK$", RO)
             If m.Success Then c = m.Groups(1).Value & If(m.Groups(2).Success, " LOGIN", " NOLOGIN")

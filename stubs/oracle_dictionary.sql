@@ -28,6 +28,11 @@ CREATE TABLE IF NOT EXISTS sys.plsql_units (
   type varchar NOT NULL CHECK (type IN ('TRIGGER','PROCEDURE','FUNCTION','PACKAGE','PACKAGE BODY')),
   source text NOT NULL, created timestamp(0) NOT NULL DEFAULT localtimestamp,
   last_ddl_time timestamp(0) NOT NULL DEFAULT localtimestamp, PRIMARY KEY (owner, name, type));
+-- Synonyms and database links are kept, not resolved (the client stores each CREATE SYNONYM / DATABASE LINK here).
+CREATE TABLE IF NOT EXISTS sys.synonyms (owner varchar NOT NULL, synonym_name varchar NOT NULL, table_owner varchar NOT NULL,
+  table_name varchar NOT NULL, db_link varchar, created timestamp(0) NOT NULL DEFAULT localtimestamp, PRIMARY KEY (owner, synonym_name));
+CREATE TABLE IF NOT EXISTS sys.db_links (owner varchar NOT NULL, db_link varchar NOT NULL, username varchar, host varchar,
+  created timestamp(0) NOT NULL DEFAULT localtimestamp, PRIMARY KEY (owner, db_link));
 -- ALTER INDEX x [NO]MONITORING USAGE (client: SELECT sys.monitoring_usage('x', true|false)).
 CREATE TABLE IF NOT EXISTS sys.index_monitoring (idx oid PRIMARY KEY,
   start_monitoring timestamp(0) NOT NULL, end_monitoring timestamp(0), base bigint NOT NULL, used boolean);
@@ -304,8 +309,10 @@ UNION ALL
 SELECT owner, name, NULL, abs(hashtext(owner || '.' || name || '.' || type)), NULL, type, created, last_ddl_time,
   to_char(last_ddl_time, 'YYYY-MM-DD:HH24:MI:SS'), 'VALID', 'N', 'N', 'N', NULL FROM sys.plsql_units
 UNION ALL
-SELECT sys._n(pg_get_userbyid(srvowner)), sys._n(srvname), NULL, oid::int8, NULL, 'DATABASE LINK', sys._ct(xmin), sys._ct(xmin),
-  to_char(sys._ct(xmin), 'YYYY-MM-DD:HH24:MI:SS'), 'VALID', 'N', 'N', 'N', NULL FROM pg_foreign_server;
+SELECT owner, name, NULL, abs(hashtext(owner || '.' || name || '.' || type)), NULL, type, created, created,
+  to_char(created, 'YYYY-MM-DD:HH24:MI:SS'), 'VALID', 'N', 'N', 'N', NULL
+FROM (SELECT owner, synonym_name, 'SYNONYM', created FROM sys.synonyms
+      UNION ALL SELECT owner, db_link, 'DATABASE LINK', created FROM sys.db_links) k(owner, name, type, created);
 
 CREATE VIEW sys._views AS
 SELECT sys._n(n.nspname) owner, sys._n(c.relname) view_name, length(v.text)::numeric text_length, v.text,
@@ -344,17 +351,15 @@ SELECT sys._n(n.nspname) sequence_owner, sys._n(c.relname) sequence_name, s.seqm
 FROM pg_sequence s JOIN pg_class c ON c.oid = s.seqrelid JOIN pg_namespace n ON n.oid = c.relnamespace
 WHERE sys._us(n.nspname);
 
--- The dictionary views reach every user through the search path: Oracle's public synonyms.
+-- The dictionary views reach every user through the search path: Oracle's public synonyms; then the users' own.
 CREATE VIEW sys._synonyms AS
 SELECT 'PUBLIC' owner, upper(relname) synonym_name, 'SYS' table_owner, upper(relname) table_name, NULL::text db_link,
   NULL::oid _oid
-FROM pg_class WHERE relnamespace = 'sys'::regnamespace AND relkind = 'v' AND relname !~ '^(_|pg_)';
+FROM pg_class WHERE relnamespace = 'sys'::regnamespace AND relkind = 'v' AND relname !~ '^(_|pg_)'
+UNION ALL
+SELECT owner, synonym_name, table_owner, table_name, db_link, NULL FROM sys.synonyms;
 
-CREATE VIEW sys._db_links AS
-SELECT sys._n(pg_get_userbyid(s.srvowner)) owner, sys._n(s.srvname) db_link,
-  (SELECT upper(substring(o from 6)) FROM unnest(m.umoptions) o WHERE o LIKE 'user=%') username,
-  array_to_string(s.srvoptions, ' ') host, sys._ct(s.xmin) created, NULL::oid _oid
-FROM pg_foreign_server s LEFT JOIN pg_user_mapping m ON m.umserver = s.oid AND m.umuser = s.srvowner;
+CREATE VIEW sys._db_links AS SELECT owner, db_link, username, host, created, NULL::oid _oid FROM sys.db_links;
 
 CREATE VIEW sys._procedures AS
 SELECT u.owner, u.name object_name, p.sub procedure_name, abs(hashtext(u.owner || '.' || u.name || '.' || u.type))::numeric object_id,
@@ -637,7 +642,7 @@ SELECT (row_number() OVER (ORDER BY w.name))::numeric recid, 'pg_wal/' || w.name
 FROM sys._wal() w;
 
 GRANT SELECT ON ALL TABLES IN SCHEMA sys TO PUBLIC;
-GRANT INSERT, UPDATE, DELETE ON sys.plsql_units TO PUBLIC;
+GRANT INSERT, UPDATE, DELETE ON sys.plsql_units, sys.synonyms, sys.db_links TO PUBLIC;
 
 -- As in Oracle, a table made in a user's schema belongs to that user, whoever makes it.
 CREATE OR REPLACE FUNCTION sys._own() RETURNS event_trigger LANGUAGE plpgsql SECURITY DEFINER AS $$
@@ -696,11 +701,11 @@ BEGIN
       CASE s.cycle_flag WHEN 'Y' THEN 'CYCLE' ELSE 'NOCYCLE' END)
       INTO r FROM sys._sequences s WHERE s.sequence_owner = o AND s.sequence_name = name;
   ELSIF t = 'SYNONYM' THEN
-    SELECT format('CREATE OR REPLACE %sSYNONYM %s FOR "%s"."%s"', CASE WHEN s.owner = 'PUBLIC' THEN 'PUBLIC ' END,
-      CASE WHEN s.owner = 'PUBLIC' THEN '"' || name || '"' ELSE q END, s.table_owner, s.table_name)
-      INTO r FROM sys._synonyms s WHERE s.owner = coalesce(schema, 'PUBLIC') AND s.synonym_name = name;
+    SELECT format('CREATE OR REPLACE %sSYNONYM %s FOR "%s"."%s"%s', CASE WHEN s.owner = 'PUBLIC' THEN 'PUBLIC ' END,
+      CASE WHEN s.owner = 'PUBLIC' THEN '"' || name || '"' ELSE q END, s.table_owner, s.table_name, '@"' || s.db_link || '"')
+      INTO r FROM sys._synonyms s WHERE s.owner = o AND s.synonym_name = name;
   ELSIF t = 'DB LINK' THEN
-    SELECT format('CREATE DATABASE LINK "%s" CONNECT TO "%s" USING ''%s''', l.db_link, l.username, l.host)
+    SELECT format('CREATE DATABASE LINK "%s"%s%s', l.db_link, ' CONNECT TO "' || l.username || '"', ' USING ' || quote_literal(l.host))
       INTO r FROM sys._db_links l WHERE l.owner = o AND l.db_link = name;
   ELSE
     SELECT string_agg(regexp_replace(u.source, '^\s*create\s+(or\s+replace\s+)?', 'CREATE OR REPLACE ', 'i'), E'\n/\n' ORDER BY u.type)

@@ -4,7 +4,7 @@ Imports System.Text.RegularExpressions
 Public Class ObjectJobsTests
     Implements IDisposable
 
-    ''' <summary>Logged on as SCOTT with one object of each kind; SQL windows open on their own (Option menu), frmMDI not being shown here.</summary>
+    ''' <summary>Logged on as SCOTT with one object of each kind (a synonym and a database link too); SQL windows open on their own (Option menu), frmMDI not being shown here.</summary>
     Public Sub New()
         TestDb.Connect()
         basOracleTool.pbolOraConn = basComm.eRetCode.ok
@@ -12,11 +12,13 @@ Public Class ObjectJobsTests
         TestDb.Exec(True, "CREATE TABLE T6_EMP (ID NUMBER(4) PRIMARY KEY, NAME VARCHAR2(20))", "CREATE SEQUENCE T6_SEQ",
                     "CREATE OR REPLACE PROCEDURE T6_PROC AS BEGIN NULL; END;", "CREATE OR REPLACE FUNCTION T6_FUNC RETURN NUMBER AS BEGIN RETURN 1; END;",
                     "CREATE OR REPLACE PACKAGE T6_PACK AS PROCEDURE P; END;",
-                    "CREATE OR REPLACE TRIGGER T6_TRG BEFORE INSERT ON T6_EMP FOR EACH ROW BEGIN NULL; END;", "GRANT SELECT ON T6_EMP TO HIST")
+                    "CREATE OR REPLACE TRIGGER T6_TRG BEFORE INSERT ON T6_EMP FOR EACH ROW BEGIN NULL; END;", "GRANT SELECT ON T6_EMP TO HIST",
+                    "CREATE SYNONYM T6_SYN FOR T6_EMP", "CREATE DATABASE LINK T6_LINK CONNECT TO HIST IDENTIFIED BY hist USING 'localhost:1521/ORCL'")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        TestDb.Exec(True, "DROP TRIGGER T6_TRG", "DROP TABLE T6_EMP", "DROP SEQUENCE T6_SEQ", "DROP PROCEDURE T6_PROC", "DROP FUNCTION T6_FUNC", "DROP PACKAGE T6_PACK")
+        TestDb.Exec(True, "DROP TRIGGER T6_TRG", "DROP TABLE T6_EMP", "DROP SEQUENCE T6_SEQ", "DROP PROCEDURE T6_PROC", "DROP FUNCTION T6_FUNC", "DROP PACKAGE T6_PACK",
+                    "DROP SYNONYM T6_SYN", "DROP DATABASE LINK T6_LINK")
     End Sub
 
     ''' <summary>Every toolbar button and Other menu entry of frmMDI (the key it hands to pExecute): rows, the field list and the row count.</summary>
@@ -31,9 +33,9 @@ Public Class ObjectJobsTests
     <InlineData("USER_SEQUENCES", True)>
     <InlineData("SESSION", True)>
     <InlineData("SNAPSHOT", False)>
-    <InlineData("SYNONYM", False)>
+    <InlineData("SYNONYM", True)>
     <InlineData("TRIGGER", True)>
-    <InlineData("DATABASELINK", False)>
+    <InlineData("DATABASELINK", True)>
     <InlineData("GRANTS", True)>
     <InlineData("LOCK", True)>
     <InlineData("<全て>", True)>
