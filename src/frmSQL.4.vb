@@ -27,7 +27,6 @@ Partial Public Class frmSQL
         Dim i_MaxRecNum As Integer
         i_MaxRecNum = basComm.pIn2Number(TxtMaxNum.Text) '' 取出し最大件数
         ''■初期処理
-        SetTextBoxSQLColor()
         If TxtSQL.SelectionLength = 0 Then
             ''
         Else
@@ -36,6 +35,8 @@ Partial Public Class frmSQL
             intRealStartPos = intSelectStart + 1
             SearchSql = Mid(TxtSQL.Text, intRealStartPos, TxtSQL.SelectionLength)
         End If
+        ' Coloring rewrites the text and so drops the selection: it comes after the selection is read.
+        SetTextBoxSQLColor()
         ' A maximum of 0 falls back to the configured sample count.
         If i_MaxRecNum = 0 Then i_MaxRecNum = basOracleTool.pinfSys.intSampleRecNum
         basCommForm.pEnabledCommandBoutton(Me, False, False, True)

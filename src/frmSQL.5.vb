@@ -893,9 +893,9 @@ CONTINUE2:
                 End If
                 objText.Select(start, strKeyword.Length)
                 ' Bold is built from each match's current font, so the family and size set
-                ' elsewhere are kept.
+                ' elsewhere are kept (the box's font where Mono gives none, as across a wrap).
                 objText.SelectionFont = New Font( _
-                      objText.SelectionFont, FontStyle.Bold)
+                      If(objText.SelectionFont, objText.Font), FontStyle.Bold)
                 objText.SelectionColor = color
                 ' The search restarts after the end of the previous match, so matches never
                 ' overlap.

@@ -73,6 +73,28 @@ Public Class SqlWindowJobsTests
         f.Close()
     End Sub
 
+    <Fact>
+    Public Sub BatchWithAWrappedLineRunsEveryStatementAndASelectedOneAlone()
+        TestDb.Exec(True, "drop table T5_DDL")
+        Dim f As frmSQL = OpenWindow("")
+        f.ChkSelect.Checked = False
+        ' Under Mono the long line wraps right after an "into ": its selection has no SelectionFont (colouring stopped there).
+        Dim batch As String = "create table T5_DDL (A number(3), B varchar2(9));" & vbLf & String.Concat(Enumerable.Range(1, 4).Select(Function(i) "insert into T5_DDL values (" & i & ", 'a'); "))
+        Run(f, batch)
+        Assert.Contains("■005 のSQL文、正常終了しました.( 1件)", f.TxtSQLErr.Text)
+        Assert.Equal(4L, CLng(TestDb.Scalar("select count(*) from T5_DDL")))
+        f.TxtSQL.Select(f.TxtSQL.Text.LastIndexOf("into"), 4)
+        Assert.Equal(Drawing.Color.Red.ToArgb, f.TxtSQL.SelectionColor.ToArgb)
+
+        f.TxtSQL.Text = batch
+        f.TxtSQL.Select(batch.IndexOf("insert"), 36)
+        f.ChkSelect.Checked = False
+        f.CmdExecute.PerformClick()
+        Assert.Equal(5L, CLng(TestDb.Scalar("select count(*) from T5_DDL")))
+        TestDb.Exec(True, "drop table T5_DDL")
+        f.Close()
+    End Sub
+
     <Theory>
     <InlineData(CInt(DialogResult.No), 3L)>
     <InlineData(CInt(DialogResult.Yes), 0L)>
