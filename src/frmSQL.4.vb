@@ -147,6 +147,8 @@ Partial Public Class frmSQL
                             ' The grid is editable only when the update button is shown.
                             If Not CmdUpDate.Visible Then
                                 objGrid.ReadOnly = True
+                            Else
+                                objGrid.ReadOnly = False
                             End If
                             If bolPutField Then
                                 GridFIni(False)

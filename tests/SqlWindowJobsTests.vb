@@ -143,6 +143,21 @@ Public Class SqlWindowJobsTests
         f.Close()
     End Sub
 
+    <Fact>
+    Public Sub AnEditableResultAfterAReadOnlyOneCanBeEdited()
+        MakeTable()
+        basOracleTool.pinfSys.bolUpDateData = True
+        Dim f As frmSQL = OpenWindow("")
+        Run(f, "select NAME, count(*) from T5_EMP group by NAME")
+        Assert.False(f.CmdUpDate.Visible)
+        Run(f, "select ID, NAME from T5_EMP order by ID")
+        Assert.True(f.CmdUpDate.Visible)
+        f.objGrid.CurrentCell = f.objGrid(1, 0)
+        Assert.True(f.objGrid.BeginEdit(False))
+        f.objGrid.CancelEdit()
+        f.Close()
+    End Sub
+
     <Theory>
     <InlineData("select * from T5_EMP", 1, " WHERE NAME = 'ann'")>
     <InlineData("select * from T5_EMP", 0, " WHERE ID = 1")>
