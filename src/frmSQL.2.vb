@@ -715,7 +715,7 @@ L_DoubleClick_1:
             Exit Sub
         End If
         '最終行に設定
-        TxtSQL.Text &= vbCrLf & lstItem.Text.Replace("<CRLF>", vbLf)
+        TxtSQL.Text &= vbLf & lstItem.Text.Replace("<CRLF>", vbLf)
         '選択状態を解除
         TxtSQL.SelectionStart = TxtSQL.Text.Length
     End Sub

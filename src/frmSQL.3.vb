@@ -171,7 +171,7 @@ Partial Public Class frmSQL
         Dim strPer As String = ""
         Dim bolWhere As Boolean = False
         Dim strMoji As String = basComm.pRight(TxtSQL.Text.Trim, 1)
-        Dim strCRLF As String = vbCrLf
+        Dim strCRLF As String = vbLf
 
         If TxtSQL.Text.Trim.Length = 0 Then Exit Sub
         If minfColumn Is Nothing Then Exit Sub
@@ -197,7 +197,7 @@ Partial Public Class frmSQL
             ' is added.
             strType = minfColumn(iCol).strType
             ' Only date/time and character columns get single quotes; other values go in bare. For
-            ' example, value ABC in a 文字 column NAME after "SELECT * FROM T" appends a CRLF and "
+            ' example, value ABC in a 文字 column NAME after "SELECT * FROM T" appends an LF and "
             ' WHERE NAME = 'ABC'".
             If strType = "日付/時間" OrElse strType = "文字" Then
                 strPer = "'"
@@ -224,7 +224,7 @@ Partial Public Class frmSQL
         Dim strSql As String = TxtSQL.Text
         Dim strMoji As String = basComm.pRight(TxtSQL.Text.Trim, 1)
         Dim bolWhere As Boolean = False
-        Dim strCRLF As String = vbCrLf
+        Dim strCRLF As String = vbLf
 
         ' Each selected item is wrapped in TxtMark. Items A and B with mark ' give " IN ('A','B')
         ' ", and with nothing selected the list inside IN is empty.

@@ -170,7 +170,7 @@ Public Class SqlWindowJobsTests
         f.ActiveControl = f.objGrid
         f.objGrid.CurrentCell = f.objGrid(col, 0)
         f.objMenuPopUpWhere.PerformClick()
-        Assert.Equal(sql & vbLf & added, f.TxtSQL.Text.Replace(vbCr, ""))
+        Assert.Equal(sql & vbLf & added, f.TxtSQL.Text)
         f.Close()
     End Sub
 
@@ -186,7 +186,7 @@ Public Class SqlWindowJobsTests
         f.LstValue.SetSelected(0, True) : f.LstValue.SetSelected(2, True)
         f.ActiveControl = f.LstValue
         Invoke(f, "LstValue_DoubleClick")
-        Assert.EndsWith(" AND NAME IN ('ann','cy') ", f.TxtSQL.Text)
+        Assert.EndsWith("ID" & vbLf & " AND NAME IN ('ann','cy') ", f.TxtSQL.Text)
         f.Close()
     End Sub
 
@@ -210,7 +210,7 @@ Public Class SqlWindowJobsTests
         Dim g As frmSQL = OpenWindow("select * from")
         g.lstItem.SelectedItem = item
         Invoke(g, "lstItem_DoubleClick")
-        Assert.Equal("select * from" & vbLf & item, g.TxtSQL.Text.Replace(vbCr, ""))
+        Assert.Equal("select * from" & vbLf & item, g.TxtSQL.Text)
         g.objMenuItemDel1.PerformClick()
         Dim file As String = IO.Path.Combine(basOracleTool.pGetPath2ConnectUser(TestDb.DataSource, "SCOTT"), "item.lst")
         Assert.DoesNotContain(item, IO.File.ReadAllLines(file))
