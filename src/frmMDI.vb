@@ -1085,7 +1085,7 @@ Public Class frmMDI
             frmObject.MdiParent = Me : frmObject.Visible = True
         End If
 
-        frmObject.pExecute(strObject) : frmObject.Focus()
+        frmObject.pExecute(strObject) : frmObject.Activate()
     End Sub
 
     '終了処理

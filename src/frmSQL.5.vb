@@ -370,8 +370,9 @@ CONTINUE_READ:
         End If
         frmSQLHistory.LstHistory.EndUpdate()
 
-        ' Focus goes to the form first and then to the list, so typing lands in the list.
-        frmSQLHistory.Focus()
+        ' The form is activated first (sent back first: under Mono, showing it puts it first among
+        ' the MDI windows without raising it) and then the list, so typing lands in the list.
+        frmSQLHistory.SendToBack() : frmSQLHistory.Activate()
         frmSQLHistory.LstHistory.Focus()
 
     End Sub
