@@ -98,9 +98,9 @@ Public Class frmSQLBookMark
 
             strWorks = Split(frmMDI.LstBookMark.Items(ii).ToString, vbTab)
 
-            ' Only entries with exactly four tab-separated fields are compared, taking the SQL
-            ' from the third field.
-            If 3 = UBound(strWorks) Then
+            ' Only entries with exactly three tab-separated fields (name, comment, SQL) are
+            ' compared, taking the SQL from the third field.
+            If 2 = UBound(strWorks) Then
 
                 wkText2 = Replace(strWorks(2), "<CRLF>", " ")
                 wkText2 = Replace(wkText2, "<TAB>", " ")

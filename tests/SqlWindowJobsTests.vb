@@ -303,7 +303,7 @@ Public Class SqlWindowJobsTests
     End Sub
 
     <Fact>
-    Public Sub BookmarksAreAddedLoadedDeletedAndKept()
+    Public Sub BookmarksAreAddedRefusedTwiceLoadedDeletedAndKept()
         Dim mdi As frmMDI = Frm.frmMDI
         mdi.Show()
         mdi.LstBookMark.Items.Clear()
@@ -321,6 +321,10 @@ Public Class SqlWindowJobsTests
         mdi.LstBookMark.Items.Clear()
         basOracleTool.pGetSaveBookMark(basComm.eGetSave.eGet, mdi.LstBookMark)
         Assert.Equal({entry}, mdi.LstBookMark.Items.Cast(Of String))
+        f.CmdBookMarkS.PerformClick()
+        Frm.frmSQLBookMark.TxtBookMark.Text = "again"
+        Assert.Equal({"SQL文は、既にBookMark登録済みです."}, Answer(Sub() Frm.frmSQLBookMark.CmdUpDate.PerformClick(), DialogResult.OK))
+        Frm.frmSQLBookMark.Close()
 
         f.TxtSQL.Text = ""
         f.CmdBookMarkF.PerformClick()
