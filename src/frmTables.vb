@@ -31,7 +31,7 @@ Partial Public Class frmTables
 			'終了時のDB情報の保存
 			Call GetSaveFormSettingConnectLogInUser(eGetSave.eSave)
 			'ログイン情報ファイル出力
-			pinfConn.Connect = TxtConn.Text.ToLower
+			pinfConn.Connect = TxtConn.Text
 			pinfConn.User = TxtLogOwner.Text.ToString
 			pinfConn.Password = TxtLogOwnerPass.Text.ToString
 			pGetSaveConnectSetting(eGetSave.eSave, _

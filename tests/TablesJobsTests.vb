@@ -122,6 +122,29 @@ Public Class TablesJobsTests
         Assert.Equal(n, t.lstDb.Items.Count)
     End Sub
 
+    ''' <summary>A new user (settings folder of its own): log on, type SQL, exit saves it; log on again
+    ''' gives it back, and the connection keeps one settings folder.</summary>
+    <Fact>
+    Public Sub SqlTextComesBackAfterExitAndLogOn()
+        Dim strConfig As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
+        Dim strDir As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", strDir)
+        Try
+            LogOn()
+            TestDb.NewestSqlWindow().TxtSQL.Text = "select 'kept' from dual"
+            ' Exit as frmMDI runs it, less Application.Exit (that would end the test host's windows): the Tables window's
+            ' exit step, then the SQL windows save and close.
+            F.frmTables.pFormClose()
+            basOracleTool.pCloseSQLWindowForm()
+            LogOn()
+            Assert.Contains("select 'kept' from dual", Application.OpenForms.OfType(Of frmSQL)().Select(Function(x) x.TxtSQL.Text))
+            Assert.Single(IO.Directory.GetDirectories(basOracleTool.pGetPath2Setting(), "*_SCOTT"))
+        Finally
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", strConfig)
+            IO.Directory.Delete(strDir, True)
+        End Try
+    End Sub
+
     ''' <summary>A wrong password: the program's message (ORA- text) and no connection; the right one connects.</summary>
     <Fact>
     Public Sub WrongPasswordFailsWithMessage()
