@@ -1405,7 +1405,7 @@ Partial Public Class frmTables
 			Dim objSw As System.IO.StreamWriter = New System.IO.StreamWriter(strFile)
 			Try
 				objSw.WriteLine("-----------------------------------")
-				objSw.WriteLine("FORM_EXCLUSION:" & Replace(TxtExclusion.Text, vbCrLf, "<CRLF>"))
+				objSw.WriteLine("FORM_EXCLUSION:" & Join(TxtExclusion.Lines, "<CRLF>"))
 				objSw.WriteLine("-----------------------------------")
 			Catch ex As Exception
 			Finally

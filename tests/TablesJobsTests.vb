@@ -174,9 +174,11 @@ Public Class TablesJobsTests
         t.CmbWhereMoji.Text = "" : t.ChkView.Checked = False
     End Sub
 
-    ''' <summary>The exclusion list: a plain name excludes that table, a name with % every table containing the rest; kept per connection and user.</summary>
+    ''' <summary>The exclusion list, one entry a line (CR LF, or LF as Mono's box gives): a plain name excludes that table, a name
+    ''' with % every table containing the rest; kept per connection and user.</summary>
     <Theory>
     <InlineData("T4_EMP" & vbCrLf & "T4_X", "T4_V")>
+    <InlineData("T4_EMP" & vbLf & "%4_v", "")>
     <InlineData("T4_E", "T4_EMP,T4_V")>
     <InlineData("%4_v", "T4_EMP")>
     <InlineData("t4_%", "")>
@@ -189,7 +191,7 @@ Public Class TablesJobsTests
         t.TxtExclusion.Text = ""
         LogOn()
         Dim names As String = String.Join(",", Items(t.LstTables).Where(Function(s) s.StartsWith("T4_")).Select(Function(s) Split(s, vbTab)(0).Trim))
-        Assert.Equal(strExclusion, t.TxtExclusion.Text)
+        Assert.Equal(strExclusion.Replace(vbCrLf, vbLf), t.TxtExclusion.Text.Replace(vbCrLf, vbLf))
         Assert.Equal(strExpect, names)
         t.TxtExclusion.Text = "" : t.ChkView.Checked = False
         t.CmdRefresh.PerformClick()
