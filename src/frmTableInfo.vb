@@ -1372,6 +1372,7 @@ Public Class frmTableInfo
         lstIndex.Items.Clear()
 
         TxtSQL.Visible = False
+        objGrid.Visible = True
         Call pControlRedrawOff(objGrid)
         CmdTableInfo.Visible = True
 

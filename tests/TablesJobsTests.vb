@@ -232,7 +232,8 @@ Public Class TablesJobsTests
         Assert.Equal(strExpect, String.Join("|", Enumerable.Range(1, 6).Select(Function(c) CStr(ti.objGrid(c, r).Value))))
     End Sub
 
-    ''' <summary>Table info: statistics, indexes (a click marks their columns), sample data, count rows, a view's text, a table in its own window.</summary>
+    ''' <summary>Table info: statistics, indexes (a click marks their columns), sample data, count rows, a view's text
+    ''' and after it a table's column grid again, a table in its own window.</summary>
     <Fact>
     Public Sub TableInfoShowsTableAndView()
         TestDb.Exec(False, "ANALYZE TABLE T4_EMP COMPUTE STATISTICS")
@@ -264,6 +265,7 @@ Public Class TablesJobsTests
         ti = PickTable(t, "T4_V")
         Assert.Equal("VIEW", ti.lblObject.Text)
         Assert.Matches("(?is)select.*empno.*from.*t4_emp", ti.TxtSQL.Text)
+        Assert.True(PickTable(t, "T4_EMP").objGrid.Visible)
 
         Dim sub1 As frmTableInfo = PickTable(t, "T4_EMP", True)
         Assert.NotSame(F.frmTableInfo, sub1)
