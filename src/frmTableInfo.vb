@@ -635,7 +635,7 @@ Public Class frmTableInfo
             If ix = gc.Count - 1 Then
                 strValue = "Sql &= "" " & strValues & vbCrLf
             Else
-                strValue &= "Sql &= & ""," & strValues & vbCrLf
+                strValue &= "Sql &= ""," & strValues & vbCrLf
             End If
 
         Next

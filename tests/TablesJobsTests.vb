@@ -308,6 +308,8 @@ Public Class TablesJobsTests
         Assert.Matches("^Sql = ""Select ""\r\nSql &= ""(EMPNO,ENAME|ENAME,EMPNO)""\r\nSql &= "" From T4_EMP""$", Clipboard.GetText())
         ti.objPopUpVBUpdate.PerformClick()
         Assert.Contains("Sql &= "" ENAME = 'varchar2'""" & vbCrLf & "Sql &= "" Where EMPNO = number""", Clipboard.GetText())
+        ti.objPopUpVBInSert.PerformClick()
+        Assert.All(Split(Clipboard.GetText().TrimEnd(), vbCrLf), Sub(s) Assert.Matches("^Sql &?= ""[^""]*""(\t'\w+)?$", s))
     End Sub
 
     ''' <summary>Table and column comments written from table info come back after a refresh; the logical name goes to ZZ_TABLEINFO_, the list and kanri_table.txt.</summary>
