@@ -266,6 +266,7 @@ Public Class FileJobsTests
     <InlineData(2, "tablespaces=(PG_DEFAULT )")>
     Public Sub ExportDefinition(intMode As Integer, strMode As String)
         Dim t As frmTables = LogOn()
+        t.TxtLogOwner.Text = "SCOTT" : t.TxtLogOwnerPass.Text = "tiger"
         Dim f As frmIMPEXP = Shown(New frmIMPEXP)
         Assert.Contains("HIST", f.CmbOwner.Items.Cast(Of String)())
         Assert.Equal("SCOTT", f.CmbUser.Text)
