@@ -263,7 +263,7 @@ Public Class frmAddField
         '処理中(True:処理中）
         If mbolGetTableList = True Then Exit Sub
         PanLog.Visible = False '処理Log の出力見
-        pRetVal = GetLogTable2ListBox(True, True)
+        pRetVal = GetLogTable2ListBox(sender IsNot CmdGetHisTriggerOK, True)
 
     End Sub
 
@@ -428,24 +428,9 @@ Public Class frmAddField
         pOpenSQLWindows(ExeSql, Me, "", frmMDI.objMenuOptionSQLWindow.Checked, True, False, False, "")
     End Sub
     Private Sub CmdGetHisTriggerOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdGetHisTriggerOK.Click
-        Dim strMsg1 As String = "SysDbaでは処理できません。"
-        If pSysDba = True Then
-            MsgBox(strMsg1, MsgBoxStyle.Critical, "確認")
-            Exit Sub
-        End If
-        If IsNull(CmbOwner.Text, True) = False Then
-            pRetVal = pODPChkUserName(pOraConn, CmbOwner.Text, strMsg1)
-            If pRetVal = eRetCode.failed Then
-                MsgBox(strMsg1, MsgBoxStyle.Critical, "確認")
-                mbolGetTableList = False
-                Exit Sub
-            End If
-        End If
+        ' 未定義一覧取得と同じ確認の後, 履歴Triggerのあるテーブルを一覧する.
+        CmdGetHisTriggerNO_Click(sender, e)
 
-        '処理中(True:処理中）
-        If mbolGetTableList = True Then Exit Sub
-        PanLog.Visible = False '処理Log の出力見
-        pRetVal = GetLogTable2ListBox(False, True)
     End Sub
 
     Private Sub CmdSQLTrigger_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSQLTrigger.Click
