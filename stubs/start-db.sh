@@ -18,7 +18,12 @@ if [ ! -f "$data/PG_VERSION" ]; then
   pg "$bin/initdb" -D "$data" -U postgres -E UTF8 --locale=C.UTF-8 --auth-local=peer --auth-host=scram-sha-256 >/dev/null
   printf "listen_addresses = '127.0.0.1'\nport = 1521\nunix_socket_directories = '%s'\nshared_preload_libraries = 'pg_stat_statements'\ntrack_commit_timestamp = on\n" "$data" >>"$data/postgresql.conf"
 fi
-pg "$bin/pg_ctl" -D "$data" status >/dev/null || pg "$bin/pg_ctl" -D "$data" -w -l "$data/server.log" start >/dev/null
+if ! pg "$bin/pg_isready" -q -h "$data" -p 1521; then
+  # a lock file left by a server that no longer runs (its PID may now be another process's) is removed
+  pid=$(head -1 "$data/postmaster.pid" 2>/dev/null || true)
+  grep -qsF "$data" "/proc/${pid:-0}/cmdline" || rm -f "$data/postmaster.pid" "$data/.s.PGSQL.1521.lock"
+  pg "$bin/pg_ctl" -D "$data" -w -l "$data/server.log" start >/dev/null
+fi
 [ -n "$(sql -d postgres -tAc "SELECT 1 FROM pg_database WHERE datname = 'ORCL'")" ] || sql -d postgres -c 'CREATE DATABASE "ORCL"'
 sql -d ORCL <<'SQL'
 DO $$BEGIN
