@@ -204,7 +204,7 @@ Public Class frmObject
         End If
 
         'フォーム：表示
-        frmDDL.Focus()
+        frmDDL.Activate()
         frmDDL.TxtSQL.Focus()
 
     End Sub

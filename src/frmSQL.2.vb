@@ -579,7 +579,7 @@ L_DoubleClick_1:
     '　機能：ブックマークに登録
     Private Sub objMenuPopUpSaveItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles objMenuPopUpSaveItem.Click
         Dim OpStart As Integer = TxtSQL.SelectionStart
-        Dim OpLen As Integer = TxtSQL.SelectionLength
+        Dim OpLen As Integer = TxtSQL.SelectedText.Length
         Dim strOp As String = ""
 
         If TxtSQL.Text.Length = 0 Then

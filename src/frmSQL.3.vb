@@ -558,7 +558,7 @@ Partial Public Class frmSQL
     Private Sub ClipBoardPaste(ByVal strMoji As String)
         Dim intSelect As Integer = TxtSQL.SelectionStart
         Dim intAddLen As Integer = 0
-        Dim intLength As Integer = TxtSQL.SelectionLength
+        Dim intLength As Integer = TxtSQL.SelectedText.Length
         ' A null or empty paste moves the caret by 0.
         If basComm.IsNull(strMoji, True) = False Then
             intAddLen = Len(strMoji)

@@ -33,7 +33,7 @@ Partial Public Class frmSQL
             ' SelectionStart is 0-based and Mid is 1-based, hence the + 1. A selection at index 10
             ' with length 5 takes Mid positions 11 to 15.
             intRealStartPos = intSelectStart + 1
-            SearchSql = Mid(TxtSQL.Text, intRealStartPos, TxtSQL.SelectionLength)
+            SearchSql = Mid(TxtSQL.Text, intRealStartPos, TxtSQL.SelectedText.Length)
         End If
         ' Coloring rewrites the text and so drops the selection: it comes after the selection is read.
         SetTextBoxSQLColor()

@@ -71,7 +71,7 @@ Public Class frmSQLBookMark
 
     ''' <summary>
     ''' Returns failed on the first stored SQL that matches the edited SQL once whitespace is
-    ''' removed, and ok otherwise.
+    ''' removed and case ignored, and ok otherwise.
     ''' </summary>
     Private Function ChkBookMark2Overlap() As basComm.eRetCode
 
@@ -104,7 +104,7 @@ Public Class frmSQLBookMark
 
                 wkText2 = Replace(strWorks(2), "<CRLF>", " ")
                 wkText2 = Replace(wkText2, "<TAB>", " ")
-                wkText2 = Replace(wkText2, " ", "")
+                wkText2 = LCase(Replace(wkText2, " ", ""))
 
                 If wkText2 = wkText Then
                     'SQL文において、BookMark2が登録されているか、チェック

@@ -490,6 +490,7 @@ Public Class frmTableInfo
                 End If
                 frmDDL.TxtSQL.Text = strDDL
 
+                frmDDL.Activate()
                 frmDDL.TxtSQL.Focus()
             End If
 

@@ -200,20 +200,34 @@ Public Class SqlWindowJobsTests
         f.Close()
     End Sub
 
+    ''' <summary>A statement selected over several lines runs alone, the next line's first letter not with it.</summary>
+    <Fact>
+    Public Sub StatementSelectedOverSeveralLinesRunsAlone()
+        MakeTable()
+        Dim stmt As String = "select NAME" & vbLf & "from T5_EMP" & vbLf & "where ID = 2;"
+        Dim f As frmSQL = OpenWindow(stmt & vbLf & "UPDATE T5_EMP SET NAME = 'x'")
+        f.TxtSQL.Select(0, stmt.Length)
+        f.CmdExecute.PerformClick()
+        Assert.False(f.TxtSQLErr.Visible, f.TxtSQLErr.Text)
+        Assert.Equal("bob", f.objGrid(0, 0).Value)
+        f.Close()
+    End Sub
+
+    ''' <summary>項目保存 of three lines to the end of the text: the item comes back and is deleted.</summary>
     <Fact>
     Public Sub SavedItemsAreKeptInsertedAndDeleted()
-        Dim item As String = "T5_" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        Dim f As frmSQL = OpenWindow(item & " where 1=1")
+        Dim item As String = "T5_" & Guid.NewGuid().ToString("N").Substring(0, 8) & vbLf & "where 1=1" & vbLf & "and 2=2"
+        Dim f As frmSQL = OpenWindow(item)
         f.TxtSQL.Select(0, item.Length)
         f.objMenuPopUpSaveItem.PerformClick()
         f.Close()
         Dim g As frmSQL = OpenWindow("select * from")
-        g.lstItem.SelectedItem = item
+        g.lstItem.SelectedItem = item.Replace(vbLf, "<CRLF>")
         Invoke(g, "lstItem_DoubleClick")
         Assert.Equal("select * from" & vbLf & item, g.TxtSQL.Text)
         g.objMenuItemDel1.PerformClick()
         Dim file As String = IO.Path.Combine(basOracleTool.pGetPath2ConnectUser(TestDb.DataSource, "SCOTT"), "item.lst")
-        Assert.DoesNotContain(item, IO.File.ReadAllLines(file))
+        Assert.DoesNotContain(item.Replace(vbLf, "<CRLF>"), IO.File.ReadAllLines(file))
         g.Close()
     End Sub
 
@@ -307,15 +321,15 @@ Public Class SqlWindowJobsTests
         Dim mdi As frmMDI = Frm.frmMDI
         mdi.Show()
         mdi.LstBookMark.Items.Clear()
-        Dim f As frmSQL = OpenWindow("--mine" & vbLf & "--note" & vbLf & "select 1" & vbLf & "from dual")
+        Dim f As frmSQL = OpenWindow("--mine" & vbLf & "--note" & vbLf & "SELECT 1" & vbLf & "FROM DUAL")
         f.CmdBookMarkS.PerformClick()
         Dim bm As frmSQLBookMark = Frm.frmSQLBookMark
-        Assert.Equal({"mine", "note", "select 1" & vbLf & "from dual"}, {bm.TxtBookMark.Text, bm.TxtComment.Text, bm.TxtSQL.Text.Replace(vbCr, "")})
+        Assert.Equal({"mine", "note", "SELECT 1" & vbLf & "FROM DUAL"}, {bm.TxtBookMark.Text, bm.TxtComment.Text, bm.TxtSQL.Text.Replace(vbCr, "")})
         bm.TxtBookMark.Text = ""
         Assert.Equal({"登録名が未設定です."}, Answer(Sub() bm.CmdUpDate.PerformClick(), DialogResult.OK))
         bm.TxtBookMark.Text = "mine"
         bm.CmdUpDate.PerformClick()
-        Dim entry As String = "mine" & vbTab & "note" & vbTab & "select 1<CRLF>from dual"
+        Dim entry As String = "mine" & vbTab & "note" & vbTab & "SELECT 1<CRLF>FROM DUAL"
         Assert.Equal({entry}, mdi.LstBookMark.Items.Cast(Of String))
         basOracleTool.pGetSaveBookMark(basComm.eGetSave.eSave, mdi.LstBookMark)
         mdi.LstBookMark.Items.Clear()
@@ -331,7 +345,7 @@ Public Class SqlWindowJobsTests
         Assert.True(mdi.PanBookMark.Visible)
         mdi.LstBookMark.SelectedIndex = -1
         mdi.LstBookMark.SelectedIndex = 0
-        Assert.Equal("--mine" & vbLf & "--note" & vbLf & "select 1" & vbLf & "from dual", f.TxtSQL.Text)
+        Assert.Equal("--mine" & vbLf & "--note" & vbLf & "SELECT 1" & vbLf & "FROM DUAL", f.TxtSQL.Text)
         mdi.objMenuDel.PerformClick()
         Assert.Equal(0, mdi.LstBookMark.Items.Count)
         f.Close()
