@@ -1111,9 +1111,10 @@ Public Class frmMDI
 
     Public Sub pSaveLogonSetting()
         pGetSaveBookMark(basComm.eGetSave.eSave, LstBookMark)
-        pinfConn.User = frmTables.TxtLogOwner.Text.ToString
-        pinfConn.Password = frmTables.TxtLogOwnerPass.Text.ToString
-        pGetSaveConnectSetting(basComm.eGetSave.eSave, pIn2String(frmTables.TxtConn.Text, False, "", False), pIn2String(frmTables.TxtUser.Text, False, "", False), pinfConn)
+        Dim infLogOwner As pinfConnectSetting = pinfConn
+        infLogOwner.User = frmTables.TxtLogOwner.Text.ToString
+        infLogOwner.Password = frmTables.TxtLogOwnerPass.Text.ToString
+        pGetSaveConnectSetting(basComm.eGetSave.eSave, pIn2String(frmTables.TxtConn.Text, False, "", False), pIn2String(frmTables.TxtUser.Text, False, "", False), infLogOwner)
 
         frmSQLHistory.pSaveSqlHistory()
 

@@ -32,12 +32,13 @@ Partial Public Class frmTables
 			Call GetSaveFormSettingConnectLogInUser(eGetSave.eSave)
 			'ログイン情報ファイル出力
 			pinfConn.Connect = TxtConn.Text
-			pinfConn.User = TxtLogOwner.Text.ToString
-			pinfConn.Password = TxtLogOwnerPass.Text.ToString
+			Dim infLogOwner As pinfConnectSetting = pinfConn
+			infLogOwner.User = TxtLogOwner.Text.ToString
+			infLogOwner.Password = TxtLogOwnerPass.Text.ToString
 			pGetSaveConnectSetting(eGetSave.eSave, _
 								   pIn2String(TxtConn.Text, False, "", False), _
 								   pIn2String(TxtUser.Text, False, "", False), _
-								   pinfConn)
+								   infLogOwner)
 
 		End If
 

@@ -122,8 +122,8 @@ Public Class TablesJobsTests
         Assert.Equal(n, t.lstDb.Items.Count)
     End Sub
 
-    ''' <summary>A new user (settings folder of its own): log on, type SQL, exit saves it; log on again
-    ''' gives it back, and the connection keeps one settings folder.</summary>
+    ''' <summary>A new user (settings folder of its own): log on, type SQL, choose HIST as log owner, exit saves the SQL;
+    ''' log on again gives it back, the connection keeps one settings folder, and that folder keeps the log owner.</summary>
     <Fact>
     Public Sub SqlTextComesBackAfterExitAndLogOn()
         Dim strConfig As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
@@ -132,13 +132,16 @@ Public Class TablesJobsTests
         Try
             LogOn()
             TestDb.NewestSqlWindow().TxtSQL.Text = "select 'kept' from dual"
-            ' Exit as frmMDI runs it, less Application.Exit (that would end the test host's windows): the Tables window's
-            ' exit step, then the SQL windows save and close.
+            F.frmTables.TxtLogOwner.Text = "HIST" : F.frmTables.TxtLogOwnerPass.Text = "hist"
+            ' Exit as frmMDI runs it, less Application.Exit (that would end the test host's windows): its own save, the Tables
+            ' window's exit step, then the SQL windows save and close.
+            F.frmMDI.pSaveLogonSetting()
             F.frmTables.pFormClose()
             basOracleTool.pCloseSQLWindowForm()
+            Assert.EndsWith("_SCOTT", Assert.Single(IO.Directory.GetDirectories(basOracleTool.pGetPath2Setting(), "*_ORCL_*")))
+            Assert.Contains("LogTableOwner:HIST", IO.File.ReadAllText(IO.Path.Combine(basOracleTool.pGetPath2ConnectUser(TestDb.DataSource, "SCOTT"), "veldeVexDbSett.ini")))
             LogOn()
             Assert.Contains("select 'kept' from dual", Application.OpenForms.OfType(Of frmSQL)().Select(Function(x) x.TxtSQL.Text))
-            Assert.Single(IO.Directory.GetDirectories(basOracleTool.pGetPath2Setting(), "*_SCOTT"))
         Finally
             Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", strConfig)
             IO.Directory.Delete(strDir, True)
