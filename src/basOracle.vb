@@ -154,6 +154,14 @@ Module basOracle
         End If
 
         '-----------------------------------------------------
+        ' delete
+        '-----------------------------------------------------
+        If Sql.IndexOf(" delete ") > -1 Then
+            pChkSQLtoSelect = eSQLMode.eDelete
+            Exit Function
+        End If
+
+        '-----------------------------------------------------
         ' 前処理 2 文字列分解
         '-----------------------------------------------------
         iWork = Split(Sql, " ", , vbTextCompare)
@@ -216,16 +224,16 @@ Module basOracle
             ElseIf InStr(workString, "show--") > 0 Then
                 pChkSQLtoSelect = eSQLMode.eSelect
                 Exit For
-            ElseIf InStr(workString, "sho") > 0 Then
+            ElseIf workString = "sho" Then
                 pChkSQLtoSelect = eSQLMode.eSelect
                 Exit For
             ElseIf InStr(workString, "sho--") > 0 Then
                 pChkSQLtoSelect = eSQLMode.eSelect
                 Exit For
-            ElseIf InStr(workString, "desc") > 0 Then
+            ElseIf workString = "desc" Then
                 pChkSQLtoSelect = eSQLMode.eDesc
                 Exit For
-            ElseIf InStr(workString, "describe") > 0 Then
+            ElseIf workString = "describe" Then
                 pChkSQLtoSelect = eSQLMode.eDesc
                 Exit For
             End If

@@ -12,6 +12,8 @@ Public Class SqlModeTests
     <InlineData("grant select on emp to hist", basOracle.eSQLMode.eOther)>
     <InlineData("desc emp", basOracle.eSQLMode.eDesc)>
     <InlineData("create table t (a number)", basOracle.eSQLMode.eOther)>
+    <InlineData("delete from emp where deptno in (select deptno from dept)", basOracle.eSQLMode.eDelete)>
+    <InlineData("drop table shop", basOracle.eSQLMode.eOther)>
     Public Sub StatementKinds(sql As String, expected As Integer)
         Assert.Equal(expected, CInt(basOracle.pChkSQLtoSelect(sql)))
     End Sub
