@@ -82,6 +82,9 @@ Module basOracleForm
             strMsg = strMsg & vbCrLf & " " & ex.Message
             strMsg = strMsg & vbCrLf & "のエラーがありました."
         Finally
+            If DR IsNot Nothing Then
+                DR.Close()
+            End If
             If Cmd IsNot Nothing Then
                 Cmd.Dispose()
             End If
