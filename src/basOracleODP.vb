@@ -107,7 +107,7 @@ Module basOracleODP
         Dim bolExecError As Boolean = False
         Dim objCmd As OracleCommand
 
-        If i > 0 And InStr(UCase(Sql), "TABLE") > i Then
+        If i > 0 AndAlso InStr(i, UCase(Sql), "TABLE") > i Then
             pRetMsgBox = MsgBox("TRUNCATE TABLE　を実行しようとしています。" & vbCrLf & "テーブルの内容が全て消えます." & vbCrLf & "復元できません." & vbCrLf & "実行しますか?",
                                 MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "確認")
             If pRetMsgBox = MsgBoxResult.No Then Return eRetCode.failed

@@ -134,10 +134,10 @@ Module basOracleOleDB
         strMsg = ""
         i = InStr(UCase(Sql), "TRUNCATE")
         ' This matches case-insensitively anywhere in the script, including comments and literals.
-        ' It fires when "TABLE" first appears after the first "TRUNCATE". If the user answers No,
+        ' It fires when "TABLE" appears anywhere after the first "TRUNCATE". If the user answers No,
         ' the function returns failed without touching rMsg. DefaultButton2 makes No the default
         ' answer.
-        If i > 0 And InStr(UCase(Sql), "TABLE") > i Then
+        If i > 0 AndAlso InStr(i, UCase(Sql), "TABLE") > i Then
             strMsg = "TRUNCATE TABLE　を実行しようとしています。"
             strMsg = strMsg & vbCrLf & "テーブルの内容が全て消えます."
             strMsg = strMsg & vbCrLf & "復元できません."
@@ -215,13 +215,10 @@ Module basOracleOleDB
                     rMsg = ex.Message
                 End If
                 bolExecError = True
-            Finally
-                If bolExecOK = True Then
-                    objCmd.Dispose()
-                End If
             End Try
 NextLine:
         Next i
+        objCmd.Dispose()
 
         If bolExecError = False Then
             pOLEDBExecSql2DDL = basComm.eRetCode.ok

@@ -37,7 +37,7 @@ Partial Public Class frmSQL
         foundIndex = InStr(sboDBIn, "TRUNCATE")    'SQL文にTRUNCATEが存在するか？
         'TRUNCATEのコマンドは処理に時間がかかるため、
         'メッセージを出力する.
-        If foundIndex > 0 And InStr(sboDBIn, "TABLE") > foundIndex Then
+        If foundIndex > 0 AndAlso InStr(foundIndex, sboDBIn, "TABLE") > foundIndex Then
             strIn = "TRUNCATE TABLE　を実行しようとしています。"
             strIn = strIn & vbCrLf & "テーブルの内容が全て消えます."
             strIn = strIn & vbCrLf & "復元できません."

@@ -96,13 +96,14 @@ Public Class SqlWindowJobsTests
     End Sub
 
     <Theory>
-    <InlineData(CInt(DialogResult.No), 3L)>
-    <InlineData(CInt(DialogResult.Yes), 0L)>
-    Public Sub TruncateAsksFirst(answer As Integer, rowsLeft As Long)
+    <InlineData(CInt(DialogResult.No), 3L, "")>
+    <InlineData(CInt(DialogResult.Yes), 0L, "")>
+    <InlineData(CInt(DialogResult.No), 3L, "comment on table T5_EMP is 'staff';" & vbLf)>
+    Public Sub TruncateAsksFirst(answer As Integer, rowsLeft As Long, strBefore As String)
         MakeTable()
         Dim f As frmSQL = OpenWindow("")
         f.ChkSelect.Checked = False
-        Dim msgs = TestDb.Answer(Sub() Run(f, "truncate table T5_EMP"), CType(answer, DialogResult))
+        Dim msgs = TestDb.Answer(Sub() Run(f, strBefore & "truncate table T5_EMP"), CType(answer, DialogResult))
         Assert.Single(msgs)
         Assert.Equal(rowsLeft, CLng(TestDb.Scalar("select count(*) from T5_EMP")))
         f.Close()
