@@ -123,7 +123,7 @@ Module basOracleReservedWord
             w_lst.Add("CPU_PER_CALL")
             w_lst.Add("CPU_PER_SESSION")
             w_lst.Add("CREATE")
-            w_lst.Add("CURREN_USER")
+            w_lst.Add("CURRENT_USER")
             w_lst.Add("CURRENT")
             w_lst.Add("CURRENT_SCHEMA")
             w_lst.Add("CURSOR")
