@@ -888,6 +888,11 @@ Module basOracleTool
 
                 For wRow = 0 To objSpread.RowCount - 1
 
+                    If wRow > 99 Then
+                        wbolLimit = True
+                        Exit For
+                    End If
+
                     If IsNull(objSpread.Item(wColumn, wRow).Value, True) Then
                         wValue = "(null)"
                     Else
@@ -913,10 +918,6 @@ Module basOracleTool
 
                     w_csv = w_csv & "," & wValue
 
-                    If wRow > 99 Then
-                        wbolLimit = True
-                        Exit For
-                    End If
                 Next
 
                 w_Fs.WriteLine(w_csv)
