@@ -63,8 +63,8 @@ Module basStartUp
     '　戻値：basComm.eRetCode.ok     = 登録成功, basComm.eRetCode.failed = 登録失敗
     '----------------------------------------------------------------------------
     Public Function pCreateStatUp(Optional ByVal strCommand As String = "") As basComm.eRetCode
-        Dim objText As Object
-        Dim objSH As Object
+        Dim objText As Object = Nothing
+        Dim objSH As Object = Nothing
         Dim sAppPath As String
         Dim rErMsg As String = ""
         Dim rPath As String
@@ -100,6 +100,9 @@ Module basStartUp
             rErMsg = rErMsg & vbCrLf & " " & ex.Message
             rErMsg = rErMsg & vbCrLf & "のエラーがありました."
             MsgBox(rErMsg, vbCritical, "確認")
+        Finally
+            If objText IsNot Nothing AndAlso IsComObject(objText) Then ReleaseComObject(objText)
+            If objSH IsNot Nothing AndAlso IsComObject(objSH) Then ReleaseComObject(objSH)
         End Try
     End Function
 
