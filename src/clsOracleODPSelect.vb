@@ -121,6 +121,11 @@ Public Class clsOracleODPSelect
 
         Try
             strErrMsg = ""
+            If bolPutExplainPlan = True Then
+                objOraCmd.ExecuteNonQuery()
+                Sql = "SELECT PLAN_TABLE_OUTPUT FROM TABLE(DBMS_XPLAN.DISPLAY('PLAN_TABLE',NULL,'SERIAL'))"
+                objOraCmd.CommandText = Sql
+            End If
             objOraRead = objOraCmd.ExecuteReader()
 
             'カウンターストップ
@@ -253,6 +258,7 @@ Public Class clsOracleODPSelect
             Dim gs As System.Drawing.Graphics = objGrid.CreateGraphics()
             ' Columns are capped at the width of 20 "w" characters in the grid font.
             Dim intMaxPix As Integer = gs.MeasureString("w", objGrid.Font).Width * 20
+            gs.Dispose()
 
             For Each objCol As DataGridViewColumn In objGrid.Columns
                 If objCol.Width > intMaxPix Then
@@ -278,19 +284,22 @@ Public Class clsOracleODPSelect
             intErrPos = InStr(strWk, """")
             If intErrPos > 0 Then
                 intCnt = InStr(intErrPos + 1, strWk, """")
-                ' Takes the text from two characters after the first double quote, up to just
-                ' before the closing one. Example: quotes at 12 and 20 give Mid(strWk, 14, 6),
-                ' which is characters 14 to 19.
-                strClmName = Mid(strWk, intErrPos + 2, intCnt - 2 - intErrPos)
-                ' rinfErrPos is 1-based, and 0 when the name is not found in the SQL. The DataSet
-                ' version below reports a zero-based position instead.
-                rinfErrPos = InStr(UCase(Sql), UCase(strClmName))
+                ' Takes the text after the first double quote, up to just before the closing
+                ' one. Example: quotes at 12 and 20 give Mid(strWk, 13, 7),
+                ' which is characters 13 to 19.
+                If intCnt > intErrPos Then
+                    strClmName = Mid(strWk, intErrPos + 1, intCnt - 1 - intErrPos)
+                    ' rinfErrPos is 1-based, and 0 when the name is not found in the SQL. The DataSet
+                    ' version below reports a zero-based position instead.
+                    rinfErrPos = InStr(UCase(Sql), UCase(strClmName))
+                End If
             End If
             If bolMessagePut Then
                 MsgBox(strErrMsg, MsgBoxStyle.Critical Or MsgBoxStyle.Information, "確認")
             End If
 
         Finally
+            If objOraRead IsNot Nothing AndAlso Not objOraRead.IsClosed Then objOraRead.Close()
             objOraCmd.Dispose()
         End Try
         Call pControlRedrawOn(objGrid)
@@ -430,9 +439,11 @@ Public Class clsOracleODPSelect
                 ' This recursive call uses the default row limit 0, so it fetches all plan rows,
                 ' and plan mode is off, so the query is not prefixed again. It replaces the grid
                 ' contents, resets rInfColumn and reassigns objOraAdpter to its own adapter.
-                pODPExecSql2SelectDataSet(Sql, objConn, objGrid, objOraAdpter, , , rInfColumn)
-                pDataGridViewAutoFit(objGrid, True)
-                objGrid.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
+                bolRet = pODPExecSql2SelectDataSet(Sql, objConn, objGrid, objOraAdpter, , , rInfColumn, , , rMsg, rInStPt)
+                If bolRet Then
+                    pDataGridViewAutoFit(objGrid, True)
+                    objGrid.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
+                End If
             Else
                 ' The builder lets objOraAdpter produce INSERT, UPDATE and DELETE commands when
                 ' Update is called on the filled table.
@@ -443,7 +454,7 @@ Public Class clsOracleODPSelect
                 objGrid.EditMode = DataGridViewEditMode.EditOnF2
 
             End If
-            bolRet = True
+            If bolPutExplainPlan = False Then bolRet = True
         Catch ex As OracleException
             Dim oraErr As OracleErrorCollection = Nothing
             Dim orEr As OracleError = Nothing
@@ -461,10 +472,12 @@ Public Class clsOracleODPSelect
             intErrPos = InStr(strWk, """")
             If intErrPos > 0 Then
                 intCnt = InStr(intErrPos + 1, strWk, """")
-                strClmName = Mid(strWk, intErrPos + 2, intCnt - 2 - intErrPos)
-                ' rInStPt is zero-based, one less than InStr, so it is -1 when the name is not
-                ' found in the SQL.
-                rInStPt = InStr(UCase(Sql), UCase(strClmName)) - 1
+                If intCnt > intErrPos Then
+                    strClmName = Mid(strWk, intErrPos + 1, intCnt - 1 - intErrPos)
+                    ' rInStPt is zero-based, one less than InStr, so it is -1 when the name is not
+                    ' found in the SQL.
+                    rInStPt = InStr(UCase(Sql), UCase(strClmName)) - 1
+                End If
             End If
             bolRet = False
 

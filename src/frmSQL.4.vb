@@ -97,16 +97,12 @@ Partial Public Class frmSQL
                         If Not bolSuccess Then '' 読込み失敗
                             TxtSQLErr.Text = strErrorMessage
                             TxtSQLErr.Visible = True
-                            ' Turns intErrorLocate into a 0-based caret position. Below 0 goes to
-                            ' the start, 0 stays 0, and 5 becomes 4.
+                            ' intErrorLocate is already a 0-based caret position, -1 when the name
+                            ' is not found, which goes to the start.
                             If intErrorLocate < 0 Then
                                 TxtSQL.SelectionStart = 0
                             Else
-                                If intErrorLocate = 0 Then
-                                    TxtSQL.SelectionStart = intErrorLocate
-                                Else
-                                    TxtSQL.SelectionStart = intErrorLocate - 1
-                                End If
+                                TxtSQL.SelectionStart = intErrorLocate
                             End If
                             If TxtSQL.Enabled Then
                                 TxtSQL.Focus()
