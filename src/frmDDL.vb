@@ -15,7 +15,9 @@ Public Class frmDDL
         End If
         mbolEvents = True
         Clipboard.Clear()
-        Clipboard.SetText(TxtSQL.Text)
+        If TxtSQL.Text.Length > 0 Then
+            Clipboard.SetText(TxtSQL.Text)
+        End If
         mbolEvents = False
     End Sub
     Private Sub CmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdClose.Click

@@ -246,7 +246,9 @@ Public Class frmObject
         Clipboard.Clear()
 
         'クリップボード：書込み
-        Clipboard.SetText(TxtSQL.Text)
+        If TxtSQL.Text.Length > 0 Then
+            Clipboard.SetText(TxtSQL.Text)
+        End If
 
     End Sub
 
