@@ -447,6 +447,8 @@ Public Class frmDDLFile
             strExec = OpenFileToSql(objList(1)).Trim
 
             If strExec.ToLower.EndsWith("exit") Then
+            ElseIf strExec.EndsWith(";") AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strExec, "\bend(\s+\w+)?\s*;$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
+                strExec = strExec & vbCrLf & "exit"
             Else
                 strExec = strExec & vbCrLf & "/" & vbCrLf & "exit"
             End If
@@ -470,10 +472,10 @@ Public Class frmDDLFile
 
             ' 最初のコマンド
             If objExec.Length = 0 Then
-                objExec.AppendLine(strConnStr & " @" & strOpenFile & " > " & strLogFile)
+                objExec.AppendLine(strConnStr & " @""" & strOpenFile & """ > """ & strLogFile & """")
                 objExec.AppendLine("")
             Else
-                objExec.AppendLine(strConnStr & " @" & strOpenFile & " >> " & strLogFile)
+                objExec.AppendLine(strConnStr & " @""" & strOpenFile & """ >> """ & strLogFile & """")
                 objExec.AppendLine("")
             End If
 

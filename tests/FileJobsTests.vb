@@ -226,7 +226,7 @@ Public Class FileJobsTests
     End Sub
 
     ''' <summary>DDL file execution: the files of the extension (sub folders on or off, the work folder left out) are
-    ''' listed; the SQL*Plus batch runs numbered copies (ended by "/" and exit) into one log; nothing is run.</summary>
+    ''' listed; the SQL*Plus batch runs numbered copies (ended by exit) into one log; nothing is run.</summary>
     <Theory>
     <InlineData(True, "a.sql,sub/b.sql")>
     <InlineData(False, "a.sql")>
@@ -248,10 +248,10 @@ Public Class FileJobsTests
         Dim bat() As String = File.ReadAllLines(Directory.GetFiles(mDir, "files_*.bat").Single(), SJIS)
         Dim copy As String = Path.Combine(mDir, "zTempFiles_", "0000_a.sql")
         Assert.Equal({"CLS", "", "TIMEOUT 10", ""}, bat.Take(4))
-        Assert.Matches("^ SQLPLUS SCOTT/tiger@ORCL @" & Regex.Escape(copy) & " > " & Regex.Escape(mDir) & "/log_\d{10}\.log$", bat(4))
-        Assert.Equal("create table t7_x (a number);" & vbCrLf & "/" & vbCrLf & "exit", File.ReadAllText(copy, SJIS))
+        Assert.Matches("^ SQLPLUS SCOTT/tiger@ORCL @""" & Regex.Escape(copy) & """ > """ & Regex.Escape(mDir) & "/log_\d{10}\.log""$", bat(4))
+        Assert.Equal("create table t7_x (a number);" & vbCrLf & "exit", File.ReadAllText(copy, SJIS))
         If bolSub Then
-            Assert.EndsWith("0001_b.sql >> " & Split(bat(4), " > ")(1), bat(6))
+            Assert.EndsWith("0001_b.sql"" >> " & Split(bat(4), " > ")(1), bat(6))
             Assert.Equal("drop table t7_x;" & vbCrLf & "exit", File.ReadAllText(Path.Combine(mDir, "zTempFiles_", "0001_b.sql"), SJIS))
         End If
         Assert.Equal(If(bolSub, 8, 6), bat.Length)
