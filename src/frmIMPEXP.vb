@@ -262,7 +262,7 @@ Public Class frmIMPEXP
             TxtPassWord.Focus()
         ElseIf IsNull(TxtPathPut.Text, True) = True Then
             strMsg = "出力フォルダが未設定です."
-            CmbUser.Focus()
+            TxtPathPut.Focus()
         ElseIf IsNull(TxtEXPFile.Text, True) = True Then
             strMsg = "エクスポートファイルが未設定です."
             TxtEXPFile.Focus()
@@ -348,7 +348,7 @@ Public Class frmIMPEXP
                 sWrite.WriteLine("ECHO Oracle Exportを実行します.")
 
                 'exp UserName/Password@TnsName parfile=ParFileName
-                strConsole = "exp " & CmbUser.Text & "/" & TxtPassWord.Text & "@" & lblTns.Text & " parfile=" & strExpParPathFile
+                strConsole = "exp " & CmbUser.Text & "/" & TxtPassWord.Text & "@" & lblTns.Text & " parfile=""" & strExpParPathFile & """"
                 sWrite.WriteLine(strConsole)
                 sWrite.Close()
             Catch ex As Exception
@@ -377,6 +377,7 @@ Public Class frmIMPEXP
         If bolError = False Then
             strMsg = "所定の場所にExpバッチファイルを作成しました."
             MsgBox(strMsg, vbOKOnly + vbInformation, "確認")
+            CreateExpBatFile = eRetCode.ok
         Else
             MsgBox(strMsg, vbCritical, "確認")
         End If

@@ -276,7 +276,7 @@ Public Class FileJobsTests
         f.LstTableSpace.SetItemChecked(f.LstTableSpace.Items.IndexOf("PG_DEFAULT"), True)
         Assert.Equal({"エクスポート定義(バッチファイル)を作成します.", "所定の場所にExpバッチファイルを作成しました."}, Answer(AddressOf f.CmdEXP.PerformClick))
         Dim dmp As String = Path.Combine(mDir, "t7exp.dmp")
-        Assert.Contains("exp SCOTT/tiger@" & t.TxtConn.Text & " parfile=" & dmp & ".txt", File.ReadAllLines(dmp & ".bat", SJIS))
+        Assert.Contains("exp SCOTT/tiger@" & t.TxtConn.Text & " parfile=""" & dmp & ".txt""", File.ReadAllLines(dmp & ".bat", SJIS))
         Assert.Equal("file=" & dmp & vbCrLf & strMode, File.ReadAllText(dmp & ".txt", SJIS).TrimEnd())
         f.Close()
     End Sub
