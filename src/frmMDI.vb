@@ -634,17 +634,17 @@ Public Class frmMDI
             lblMemoryFree.Text = Format(infFree.dblFree / (1048576), "#,##0") & " MB"
 
             '***Swap
-            infSwapFree.dblMax = (My.Computer.Info.TotalVirtualMemory / 1048576)
-            ' dblMax is converted to MB here, while dblFree and both infFree fields stay in bytes.
+            infSwapFree.dblMax = My.Computer.Info.TotalVirtualMemory
+            ' dblMax and dblFree stay in bytes, like both infFree fields.
             ' Above 9999 MB the labels switch to GB, so 16384 MB shows as "16 GB".
-            If infSwapFree.dblMax > 9999 Then
-                lblSwapSize.Text = Format(infSwapFree.dblMax / 1024, "#,##0") & " GB"
+            If infSwapFree.dblMax / 1048576 > 9999 Then
+                lblSwapSize.Text = Format(infSwapFree.dblMax / (1024 * 1024 * 1024), "#,##0") & " GB"
 
                 infSwapFree.dblFree = My.Computer.Info.AvailableVirtualMemory
                 lblSwapFreeSize.Text = Format(infSwapFree.dblFree / (1024 * 1024 * 1024), "#,##0") & " GB"
 
             Else
-                lblSwapSize.Text = Format(infSwapFree.dblMax, "#,##0") & " MB"
+                lblSwapSize.Text = Format(infSwapFree.dblMax / (1048576), "#,##0") & " MB"
 
                 infSwapFree.dblFree = My.Computer.Info.AvailableVirtualMemory
                 lblSwapFreeSize.Text = Format(infSwapFree.dblFree / (1048576), "#,##0") & " MB"
@@ -723,6 +723,7 @@ Public Class frmMDI
 
                 g.FillRectangle(Brushes.Black, 0, 0, PicG.Width, PicG.Height)
 
+                p1.Dispose()
                 p1 = New Pen(Color.Gray, 1.0F)
 
                 ' Gray grid lines are drawn every 4 samples, at indexes 0, 4, ... 56.
@@ -733,6 +734,7 @@ Public Class frmMDI
                     g.DrawLine(p1, startPoint, EndPoint)
                 Next
 
+                p1.Dispose() : p2.Dispose() : pCpu.Dispose() : pDis.Dispose()
                 p1 = New Pen(Color.Blue, 2.0F)
                 p2 = New Pen(Color.Green, 2.0F)
                 pCpu = New Pen(Color.Red, 1.0F)
@@ -778,6 +780,7 @@ Public Class frmMDI
             End If
         End If
 
+        g.Dispose() : p1.Dispose() : p2.Dispose() : pCpu.Dispose() : pDis.Dispose()
         PicG.Invalidate()
 
     End Sub
@@ -1100,8 +1103,8 @@ Public Class frmMDI
         frmTables.pFormClose()
         frmObject.pFormClose()
 
-        For Each frm As Form In My.Application.OpenForms
-            If frm.Name = frm.Name Then
+        For Each frm As Form In New ArrayList(My.Application.OpenForms)
+            If frm.Name = Me.Name Then
             Else
                 frm.Close()
             End If
@@ -1214,6 +1217,7 @@ Public Class frmMDI
             strErr = "テーブル一覧の取得に失敗しました."
             strErr = strErr & vbCrLf & " " & ex.Message
             strErr = strErr & vbCrLf & "のエラーがありました."
+            MsgBox(strErr, MsgBoxStyle.Information, "確認")
         Finally
 
         End Try
