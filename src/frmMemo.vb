@@ -109,7 +109,6 @@ Public Class frmMemo
                     Try
                         sr2.WriteLine(Me.TxtMemo.Text)
 
-                    Catch ex As Exception
                     Finally
                         '閉じる
                         sr2.Close()
@@ -118,6 +117,7 @@ Public Class frmMemo
 
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, vbExclamation, "エラー")
         End Try
 
 
