@@ -188,6 +188,7 @@ Public Class frmObject
         Dim strObject As String = ""
 
         ' This needs a current row, and column 0 is taken as the object name.
+        If objGrid.CurrentRow Is Nothing Then Exit Sub
         strObject = objGrid.Item(0, objGrid.CurrentRow.Index).Value.ToString
 
         strBuf = basOracleODP.pODPGetObjectDDL(pOraConn, strObject)
@@ -1395,6 +1396,7 @@ DataGridView:
                     '項目一覧クリア
                     objGridF.Rows.Clear()
                     objGridF.Columns.Clear()
+                    mPrevSQL = ""
 
                 Else
                     If alist.Count = 0 Then
