@@ -346,6 +346,7 @@ PROC_EXIT:
                 mstrMSG = "TABLESPACE 情報の取得に失敗しました."
                 mstrMSG = mstrMSG & vbCrLf & " " & ex.Message
                 mstrMSG = mstrMSG & vbCrLf & "のエラーがありました."
+                MsgBox(mstrMSG, MsgBoxStyle.Critical, "確認")
             Finally
                 ' The command is disposed on both paths. The reader is closed only after a
                 ' complete read.
