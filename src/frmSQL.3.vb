@@ -150,6 +150,7 @@ Partial Public Class frmSQL
         If LstValueWhere.Items.Count = 0 Then
             ' With no match, a single "Not Find" entry is added.
             LstValueWhere.Items.Add("Not Find")
+            LstValueWhere.Visible = True
         Else
             LstValueWhere.Sorted = True
             LstValueWhere.Visible = True
@@ -201,6 +202,7 @@ Partial Public Class frmSQL
             ' WHERE NAME = 'ABC'".
             If strType = "日付/時間" OrElse strType = "文字" Then
                 strPer = "'"
+                strValue = strValue.Replace("'", "''")
             End If
             ' Trimming first makes the condition follow the last token instead of trailing blank
             ' lines.
@@ -230,9 +232,9 @@ Partial Public Class frmSQL
         ' ", and with nothing selected the list inside IN is empty.
         For ii As Integer = 0 To objLst.SelectedItems.Count - 1
             If strValue.Length = 0 Then
-                strValue = strPer & objLst.SelectedItems(ii) & strPer
+                strValue = strPer & Replace(objLst.SelectedItems(ii), strPer, strPer & strPer) & strPer
             Else
-                strValue &= "," & strPer & objLst.SelectedItems(ii) & strPer
+                strValue &= "," & strPer & Replace(objLst.SelectedItems(ii), strPer, strPer & strPer) & strPer
             End If
         Next
         Try
@@ -331,6 +333,9 @@ Partial Public Class frmSQL
             strMessage &= vbCrLf & " " & excpt.Message
             strMessage &= vbCrLf & "のエラーがありました."
             MsgBox(strMessage, MsgBoxStyle.Critical, "確認")
+        Finally
+            If objdr IsNot Nothing Then objdr.Dispose()
+            objCom.Dispose()
         End Try
         ' An empty result or a failed query leaves one "データなし" entry, so the list is never blank.
         If LstValue.Items.Count = 0 Then
@@ -563,7 +568,7 @@ Partial Public Class frmSQL
         If basComm.IsNull(strMoji, True) = False Then
             intAddLen = Len(strMoji)
         End If
-        If intSelect = 0 Then
+        If intSelect = 0 AndAlso TxtSQL.Text.Length = 0 Then
             TxtSQL.Text = strMoji
         Else
             Dim strL As String = ""
@@ -666,12 +671,16 @@ Partial Public Class frmSQL
                         objSWR.WriteLine("SQLERR:")
                         objSWR.WriteLine(TxtSQLErr.Text)
                     End If
-                Catch Ex As Exception
                 Finally
                     objSWR.Close()
                 End Try
             End If
         Catch exExcept As Exception
+            If bolGet = eGetSave.eGet Then
+                mbolEventsReadSQL = False
+            Else
+                MsgBox("SQLの保存に失敗しました" & vbCrLf & exExcept.Message, MsgBoxStyle.Critical, "確認")
+            End If
         End Try
     End Sub
     '//****************************************************************************

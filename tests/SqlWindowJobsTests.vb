@@ -201,6 +201,17 @@ Public Class SqlWindowJobsTests
         f.Close()
     End Sub
 
+    ''' <summary>貼り付け with the caret at the start of the text puts the clipboard's text before it.</summary>
+    <Fact>
+    Public Sub PasteAtTheStartGoesBeforeTheText()
+        Dim f As frmSQL = OpenWindow("from T5_EMP")
+        Clipboard.SetText("select * ")
+        f.TxtSQL.Select(0, 0)
+        f.objMenuPopUpPaste.PerformClick()
+        Assert.Equal("select * from T5_EMP", f.TxtSQL.Text)
+        f.Close()
+    End Sub
+
     ''' <summary>A statement selected over several lines runs alone, the next line's first letter not with it.</summary>
     <Fact>
     Public Sub StatementSelectedOverSeveralLinesRunsAlone()
