@@ -112,9 +112,7 @@ Partial Public Class frmSQL
             strMsg = strMsg & vbCrLf & "------------------------------------------"
 
             Sql = Replace(Sql, ";", "")
-            ' ii is zero-based here, so the first statement of a three-piece batch shows
-            ' "000/003". The success log line uses ii + 1.
-            Me.objlblStatus.Text = "SQL (" & ii.ToString("000") & "/" & iSqlCnt.ToString("000") & ") を実行中です...."
+            Me.objlblStatus.Text = "SQL (" & (ii + 1).ToString("000") & "/" & iSqlCnt.ToString("000") & ") を実行中です...."
             ' Pending window messages, clicks included, are handled here between statements.
             Application.DoEvents()
 
@@ -136,7 +134,7 @@ Partial Public Class frmSQL
                 Dim objErr As OracleErrorCollection = Nothing
                 Dim oErr As OracleError = Nothing
                 objErr = oExcept.Errors
-                strMsg = "×" & ii.ToString() & "件目のSQL文"
+                strMsg = "×" & (ii + 1).ToString() & "件目のSQL文"
                 For jj = 0 To objErr.Count - 1
                     strMsg = strMsg & vbCrLf & " " & objErr.Item(jj).Message
 
@@ -499,6 +497,7 @@ CONTINUE_READ:
                 objGridF(0, jj).Value = arrFieldname(jj).ToString()
                 objGridF(1, jj).Value = arrType(jj).ToString()
             Next jj
+            PutIndexField = eRetCode.ok
         Catch ex As Exception
             strMsg = ex.Message
         End Try
@@ -561,7 +560,7 @@ CONTINUE_READ:
                 Try
                     For kk = 0 To lstItem.Items.Count - 1
                         '名前の改行は<CRLF>に変換する
-                        strIn = Replace(lstItem.Items.Item(kk).ToString(), vbLf, "<CRLF>")
+                        strIn = Replace(Replace(Replace(lstItem.Items.Item(kk).ToString(), vbCrLf, "<CRLF>"), vbLf, "<CRLF>"), vbCr, "<CRLF>")
                         .WriteLine(strIn)
                     Next
 
