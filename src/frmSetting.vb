@@ -344,9 +344,7 @@ Public Class frmSetting
         Dim strPath As String = pGetPath2Setting()
 
         Dim strFolder As String = ""
-        ' This throws if the settings folder is missing. The Catch below reports the error as a
-        ' message.
-        Dim strDirs() As String = IO.Directory.GetDirectories(strPath)
+        Dim strDirs() As String = Nothing
         Dim strCompDirs() As String = Nothing
         Dim strCheckPath As String = ""
         Dim lngCompCnt As Integer = -1
@@ -357,6 +355,9 @@ Public Class frmSetting
         Dim strMsg As String = ""
 
         Try
+            ' This throws if the settings folder is missing. The Catch below reports the error as a
+            ' message.
+            strDirs = IO.Directory.GetDirectories(strPath)
             '0件時は処理なし
             If strDirs.Length = 0 Then
                 Exit Sub
@@ -429,6 +430,7 @@ Public Class frmSetting
 
         Dim strSQL As String = ""
         Dim OraCmd As OracleCommand = New OracleCommand()
+        Dim Sr As System.IO.StreamReader = Nothing
 
         Dim strMsg As String = ""
 
@@ -439,7 +441,7 @@ Public Class frmSetting
             OraCmd.CommandTimeout = pinfSys.intRequestTimeOut
 
             '読込データ宣言
-            Dim Sr As New System.IO.StreamReader(strFile,
+            Sr = New System.IO.StreamReader(strFile,
                                                  System.Text.Encoding.GetEncoding("Shift-JIS"))
             ' At end of file ReadLine returns Nothing, which VB treats as equal to "", so Continue
             ' Do jumps straight to the Loop Until test and the loop ends there. Blank lines are
@@ -484,6 +486,7 @@ Public Class frmSetting
                             MessageBoxIcon.Exclamation)
 
         Finally
+            If Sr IsNot Nothing Then Sr.Close()
             OraCmd.Dispose()
         End Try
     End Sub
