@@ -125,7 +125,9 @@ ExitDo:
         mbolEvents = True
 
         Clipboard.Clear()
-        Clipboard.SetText(TxtSQL.Text.ToString)
+        If String.IsNullOrEmpty(TxtSQL.Text) = False Then
+            Clipboard.SetText(TxtSQL.Text.ToString)
+        End If
 
         mbolEvents = False
 
