@@ -465,9 +465,11 @@ Partial Public Class frmTables
 			'最後にフォーム情報設定
 			Call GetSaveFormSetting(eGetSave.eSave)
 			mbolEvents = False
-			LoginAction = eRetCode.ok
+			If bolLogin Then LoginAction = eRetCode.ok Else LoginAction = eRetCode.failed
 		Catch ex As Exception
 			LoginAction = eRetCode.failed
+			mbolEvents = False
+			MsgBox(ex.Message, MsgBoxStyle.Critical, "確認")
 
 		End Try
 	End Function
@@ -1369,6 +1371,7 @@ Partial Public Class frmTables
 
 		If bolGet = eGetSave.eGet Then
 			CmdExclusion.BackColor = CmdLogin.BackColor
+			TxtExclusion.Text = ""
 			If System.IO.File.Exists(strFile) Then
 				Dim objSr As System.IO.StreamReader = New System.IO.StreamReader(strFile)
 				Try
@@ -1901,7 +1904,7 @@ Partial Public Class frmTables
 
 			Next
 
-			objXlApp.ActiveWindow.ActiveSheet.name = String.Concat("data_", strObject_Name)
+			objXlApp.ActiveWindow.ActiveSheet.name = Mid(String.Concat("data_", strObject_Name), 1, 31)
 
 			objXlApp.ActiveWorkbook.SaveAs(strConv, FileFormat:=51)
 
@@ -2020,6 +2023,7 @@ Partial Public Class frmTables
 			objXlApp.ActiveWorkbook.Close()
 
 		Catch ex As Exception
+			MsgBox(ex.Message, MsgBoxStyle.Critical, "確認")
 			If bolBookOpen Then
 				objSheet.Range("B2").select
 				objXlApp.ActiveWindow.FreezePanes = True
@@ -2035,6 +2039,7 @@ Partial Public Class frmTables
 
 			If bolAppOpen Then
 
+                    objXlApp.Workbooks.Close()
                     objXlApp.ScreenUpdating = True
                     objXlApp.DisplayAlerts = True
                     objXlApp.Quit()
@@ -2072,8 +2077,8 @@ Partial Public Class frmTables
 		objCmd.Connection = pOraConn
 		objCmd.CommandText = strSELECT
 
+		Dim objSw As System.IO.StreamWriter = Nothing
 		Try
-			Dim objSw As System.IO.StreamWriter
 			objSw = New System.IO.StreamWriter(strOutputFile, False, System.Text.Encoding.GetEncoding("Shift-JIS"))
 
 			objDr = objCmd.ExecuteReader ' コマンドの実行
@@ -2095,8 +2100,11 @@ Partial Public Class frmTables
 			strMsg = "テーブル一覧の取得に失敗しました."
 			strMsg = String.Concat(strMsg, ControlChars.CrLf, " ", ex.Message)
 			strMsg = String.Concat(strMsg, ControlChars.CrLf, "のエラーがありました.")
+			MsgBox(strMsg, MsgBoxStyle.Critical, "確認")
 
 		Finally
+			If objDr IsNot Nothing Then objDr.Dispose()
+			If objSw IsNot Nothing Then objSw.Dispose()
 			objCmd.Dispose()
 
 		End Try

@@ -131,6 +131,12 @@ Namespace Microsoft.Office.Interop.Excel
             Return wb
         End Function
 
+        ''' <summary>Closes every open book without saving it.</summary>
+        Public Sub Close()
+            List.Clear()
+            App.mBook = Nothing
+        End Sub
+
         ''' <summary>
         ''' Reads a delimited text file into a new active book of one sheet named after the file.
         ''' Origin is a code page (932 = Shift-JIS), else the system's default encoding is used.

@@ -148,9 +148,15 @@ Public Class TablesJobsTests
         End Try
     End Sub
 
-    ''' <summary>A wrong password: the program's message (ORA- text) and no connection; the right one connects.</summary>
+    ''' <summary>A wrong password: the program's message (ORA- text) and no connection, also through the log-on button; the
+    ''' right one connects.</summary>
     <Fact>
     Public Sub WrongPasswordFailsWithMessage()
+        Dim t As frmTables = LogOn()
+        t.CmdLogOff.PerformClick()
+        t.TxtPass.Text = "wrong"
+        Assert.Contains("ORA-01017", String.Join("", Answer(AddressOf t.CmdLogin.PerformClick, DialogResult.OK)))
+        Assert.Equal(basComm.eRetCode.failed, basOracleTool.pbolOraConn)
         Dim msg As String = ""
         basOracleTool.pOraConn = Nothing
         basOracle.pDataSource = TestDb.DataSource : basOracle.pUser = "SCOTT" : basOracle.pPass = "wrong"
