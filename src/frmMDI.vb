@@ -29,8 +29,8 @@ Public Class frmMDI
         Dim intMaxCount As Integer
         Dim infMem() As minfMemory
         Dim infSwap() As minfMemory
-        Dim intCpuIdle() As Double
-        Dim intDiskIdle() As Double
+        Dim intCpuBusy() As Double
+        Dim intDiskBusy() As Double
     End Structure
     Structure minfMemory
         Dim dblFree As Double
@@ -78,8 +78,8 @@ Public Class frmMDI
         minfMem.intMaxCount = 59 : minfMem.intCount = -1
         ReDim minfMem.infMem(minfMem.intMaxCount)
         ReDim minfMem.infSwap(minfMem.intMaxCount)
-        ReDim minfMem.intCpuIdle(minfMem.intMaxCount)
-        ReDim minfMem.intDiskIdle(minfMem.intMaxCount)
+        ReDim minfMem.intCpuBusy(minfMem.intMaxCount)
+        ReDim minfMem.intDiskBusy(minfMem.intMaxCount)
 
         ' The bitmap is created once at the load-time size of PicG, and PutGraph draws into it.
         PicG.Image = New Bitmap(PicG.Width, PicG.Height)
@@ -617,13 +617,13 @@ Public Class frmMDI
             Dim inti As Integer
             'Swap
             Dim infSwapFree As minfMemory
-            Dim intCpuIdle As Integer
-            Dim intDiskIdle As Integer
+            Dim intCpuBusy As Integer
+            Dim intDiskBusy As Integer
 
             infFree = New minfMemory
             infSwapFree = New minfMemory
-            intCpuIdle = 0
-            intDiskIdle = 0
+            intCpuBusy = 0
+            intDiskBusy = 0
 
             infFree.dblMax = My.Computer.Info.TotalPhysicalMemory
             ' 1048576 is 1024 * 1024 bytes per MB. For example, 17179869184 bytes displays as
@@ -655,8 +655,8 @@ Public Class frmMDI
 
             ' CInt rounds the busy percentages to whole numbers before they are stored, so 37.6 is
             ' stored as 38.
-            intCpuIdle = CInt(GetPerformance2CPUIdlePar())
-            intDiskIdle = CInt(GetPerformance2DiskIdlePar())
+            intCpuBusy = CInt(GetPerformance2CPUBusyPar())
+            intDiskBusy = CInt(GetPerformance2DiskBusyPar())
 
             ' Once the buffer is full, the count stays at 59 and every entry moves down one slot,
             ' dropping the oldest. For example, on the 61st sample the count reaches 60, is set
@@ -666,16 +666,16 @@ Public Class frmMDI
                 For inti = 0 To minfMem.intMaxCount - 1
                     minfMem.infMem(inti) = minfMem.infMem(inti + 1)
                     minfMem.infSwap(inti) = minfMem.infSwap(inti + 1)
-                    minfMem.intCpuIdle(inti) = minfMem.intCpuIdle(inti + 1)
-                    minfMem.intDiskIdle(inti) = minfMem.intDiskIdle(inti + 1)
+                    minfMem.intCpuBusy(inti) = minfMem.intCpuBusy(inti + 1)
+                    minfMem.intDiskBusy(inti) = minfMem.intDiskBusy(inti + 1)
 
                 Next
             End If
 
             minfMem.infMem(minfMem.intCount) = infFree
             minfMem.infSwap(minfMem.intCount) = infSwapFree
-            minfMem.intCpuIdle(minfMem.intCount) = intCpuIdle
-            minfMem.intDiskIdle(minfMem.intCount) = intDiskIdle
+            minfMem.intCpuBusy(minfMem.intCount) = intCpuBusy
+            minfMem.intDiskBusy(minfMem.intCount) = intDiskBusy
 
             PutGraph()
 
@@ -741,8 +741,8 @@ Public Class frmMDI
                 pDis = New Pen(Color.White, 1.0F)
 
                 ' The values are CInt results, so the text always ends in ".0".
-                lblACPU.Text = Format(minfMem.intCpuIdle(minfMem.intCount), "0.0") & "%"
-                lblADisk.Text = Format(minfMem.intDiskIdle(minfMem.intCount), "0.0") & "%"
+                lblACPU.Text = Format(minfMem.intCpuBusy(minfMem.intCount), "0.0") & "%"
+                lblADisk.Text = Format(minfMem.intDiskBusy(minfMem.intCount), "0.0") & "%"
 
                 ' Each pass draws the segment from sample i to sample i + 1. With only one sample
                 ' (count 0), no lines are drawn and only the labels change.
@@ -764,15 +764,15 @@ Public Class frmMDI
                     g.DrawLine(p2, startPoint, EndPoint)
 
                     '***CPU
-                    intPrevYposMem = INIT_LINE - INIT_LINE * minfMem.intCpuIdle(inti) / 90
-                    intNextYposMem = INIT_LINE - INIT_LINE * minfMem.intCpuIdle(inti + 1) / 90
+                    intPrevYposMem = INIT_LINE - INIT_LINE * minfMem.intCpuBusy(inti) / 90
+                    intNextYposMem = INIT_LINE - INIT_LINE * minfMem.intCpuBusy(inti + 1) / 90
                     startPoint = New Point(intNextXpos, intPrevYposMem)
                     EndPoint = New Point(intPrevXpos, intNextYposMem)
                     g.DrawLine(pCpu, startPoint, EndPoint)
 
                     '***Disk
-                    intPrevYposMem = INIT_LINE - INIT_LINE * minfMem.intDiskIdle(inti) / 90
-                    intNextYposMem = INIT_LINE - INIT_LINE * minfMem.intDiskIdle(inti + 1) / 90
+                    intPrevYposMem = INIT_LINE - INIT_LINE * minfMem.intDiskBusy(inti) / 90
+                    intNextYposMem = INIT_LINE - INIT_LINE * minfMem.intDiskBusy(inti + 1) / 90
                     startPoint = New Point(intNextXpos, intPrevYposMem)
                     EndPoint = New Point(intPrevXpos, intNextYposMem)
                     g.DrawLine(pDis, startPoint, EndPoint)
@@ -786,10 +786,10 @@ Public Class frmMDI
     End Sub
 
     ''' <summary>
-    ''' Despite the name, this returns the busy percentage, 100 minus idle. For example, an idle
-    ''' reading of 97.5 returns 2.5.
+    ''' This returns the busy percentage, 100 minus idle. For example, an idle reading of 97.5
+    ''' returns 2.5.
     ''' </summary>
-    Public Function GetPerformance2DiskIdlePar() As Double
+    Public Function GetPerformance2DiskBusyPar() As Double
         Dim dblLvl As Double
         Dim dblBuff As Double
         Dim inti As Integer
@@ -844,10 +844,10 @@ Public Class frmMDI
     End Function
 
     ''' <summary>
-    ''' This works like GetPerformance2DiskIdlePar, but for the Processor total. It returns 100
+    ''' This works like GetPerformance2DiskBusyPar, but for the Processor total. It returns 100
     ''' minus the idle percentage, or 0 if the counter cannot be created.
     ''' </summary>
-    Public Function GetPerformance2CPUIdlePar() As Double
+    Public Function GetPerformance2CPUBusyPar() As Double
         Dim dblLvl As Double
         Dim dblBuff As Double
         Dim inti As Integer
