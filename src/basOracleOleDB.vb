@@ -123,7 +123,6 @@ Module basOracleOleDB
         Dim objCmd As System.Data.OleDb.OleDbCommand
         Dim strMsg As String
         Dim i As Integer
-        Dim bolExecOK As Boolean
         Dim bolExecError As Boolean
         Dim strSplit() As String
         Dim j As Integer
@@ -159,7 +158,6 @@ Module basOracleOleDB
             End If
         End If
 
-        bolExecOK = False
         bolExecError = False
         ' rMsg is reset to this header, and each executed piece then appends its own block of
         ' text.
@@ -201,7 +199,6 @@ Module basOracleOleDB
                 ' Execution carries on after a failed piece. The overall result is failed if any
                 ' piece failed, even if later pieces succeeded.
                 objCmd.ExecuteNonQuery()
-                bolExecOK = True
                 rMsg = rMsg & vbCrLf & (i + 1).ToString & " のSQL文、正常終了しました."
             Catch ex As Exception
                 If bolMessage1Line = False Then
