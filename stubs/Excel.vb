@@ -93,8 +93,7 @@ Namespace Microsoft.Office.Interop.Excel
         End Property
 
         Public Sub Quit()
-            Workbooks.List.Clear()
-            mBook = Nothing
+            Workbooks.Close()
             mSelection = Nothing
             mActiveCell = Nothing
         End Sub
