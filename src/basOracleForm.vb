@@ -81,6 +81,7 @@ Module basOracleForm
             strMsg = "SQL実行に失敗しました."
             strMsg = strMsg & vbCrLf & " " & ex.Message
             strMsg = strMsg & vbCrLf & "のエラーがありました."
+            MsgBox(strMsg, MsgBoxStyle.Critical, "確認")
         Finally
             If DR IsNot Nothing Then
                 DR.Close()

@@ -89,6 +89,7 @@ Public Class clsOracleODPSelect
                 objOraRead.Dispose()
 
             Catch ex As Exception
+                intMaxLen = -1
                 MsgBox("(e01)" & ex.Message, MsgBoxStyle.Critical Or MsgBoxStyle.Information, "確認")
             End Try
         End If
@@ -145,9 +146,10 @@ Public Class clsOracleODPSelect
                         'インスタンスは、c#のため小文字にしておく
                         infColumn.strType = getTypeJPN(objOraRead.GetFieldType(intLoop).Name.ToString)
                         infColumn.intNum = intLoop + 1
-                        ' rInfColmn defaults to Nothing, so a caller must pass a list whenever
-                        ' rows may come back. infColumn is a structure, so each Add stores a copy,
-                        ' and reusing the variable does not change entries already added.
+                        ' rInfColmn defaults to Nothing, and a new list is made when the caller
+                        ' passes none. infColumn is a structure, so each Add stores a copy, and
+                        ' reusing the variable does not change entries already added.
+                        If rInfColmn Is Nothing Then rInfColmn = New ArrayList
                         rInfColmn.Add(infColumn)
 
                         objGrid.Columns.Add("COL_" & intLoop.ToString, objOraRead.GetName(intLoop).ToString)

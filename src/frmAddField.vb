@@ -991,9 +991,9 @@ Public Class frmAddField
         ReDim strTable1(0)
         ReDim strTable2(0)
 
-        ' The log schema counts as the own schema when the combo text matches the login user,
-        ' compared case-insensitively.
-        If UCase(CmbOwner.Text) = UCase(frmTables.TxtUser.Text) Then bolMyOwner = True
+        ' The log schema counts as the own schema when no owner is chosen or the combo text matches
+        ' the login user, compared case-insensitively.
+        If IsNull(CmbOwner.Text, True) OrElse UCase(CmbOwner.Text) = UCase(frmTables.TxtUser.Text) Then bolMyOwner = True
 
         LstTables.Items.Clear()
         LstCreate.Items.Clear()
@@ -1209,6 +1209,12 @@ Public Class frmAddField
                 pAddListBoxItem(strMsg1, LstLog, False, False, True, False, True, False, True)
                 'LOG_テーブルの項目を追加
                 pRetVal = pODPCreateTableName2LogField(pOraConn, strOwner2, strLogTable, strMsg2)
+                If pRetVal = eRetCode.failed Then
+                    strMsg1 = "×:作成失敗しました." & strLogTable
+                    pAddListBoxItem(strMsg1, LstLog, False, False, True, False, False, False, True)
+                    strMsg1 = vbTab & strMsg2
+                    pAddListBoxItem(strMsg1, LstLog, False, False, False, False, True, True, True)
+                End If
 
             End If
         Next
@@ -1321,8 +1327,12 @@ Public Class frmAddField
             frmMDI.pPutStatusMessage(LstCreate.Items.Item(i1).ToString & " を処理中です...", False, False, False)
             'Create Trigger
             pRetVal = pODPCreateLogHisTrigger(pOraConn, strOwner, LstCreate.Items.Item(i1).ToString, strMsg2)
-            ' Every table gets this line once pODPCreateLogHisTrigger returns.
-            LstLog.Items.Add(LstCreate.Items.Item(i1).ToString & " を作成ました.")
+            If pRetVal = eRetCode.failed Then
+                LstLog.Items.Add("×:作成失敗しました." & LstCreate.Items.Item(i1).ToString)
+                LstLog.Items.Add(vbTab & strMsg2)
+            Else
+                LstLog.Items.Add(LstCreate.Items.Item(i1).ToString & " を作成ました.")
+            End If
         Next
 
         ' Oracle can create a trigger that has compile errors. The USER_ERRORS query is opened so

@@ -429,7 +429,7 @@ Public Class frmDDLFile
         Dim strExec As String = ""
 
         If strCon.Length <> 0 Then strCon = "@" & strCon
-        strConnStr = " SQLPLUS " & pinfConn.User & "/" & pinfConn.Password & strCon
+        strConnStr = " SQLPLUS " & pinfConn.User & "/%ORAPASS%" & strCon
 
         Call basCommForm.pEnabledCommandBoutton(Me, False, False, True)
         System.Windows.Forms.Application.DoEvents()
@@ -493,6 +493,9 @@ Public Class frmDDLFile
             objStreamWriter.WriteLine("CLS")
             objStreamWriter.WriteLine("")
             objStreamWriter.WriteLine("TIMEOUT 10")
+            objStreamWriter.WriteLine("")
+            ' The password is asked for when the batch runs, so the file does not hold it.
+            objStreamWriter.WriteLine("SET /P ORAPASS=Password: ")
             objStreamWriter.WriteLine("")
             objStreamWriter.Write(objExec.ToString)
             objStreamWriter.Close()

@@ -214,7 +214,6 @@ Public Class frmIMPEXP
                 cWrite.WriteLine("-----------------------------------")
                 cWrite.WriteLine("EXPIMP_PATH:" & TxtPathPut.Text.ToString)
                 cWrite.WriteLine("EXPIMP_USER:" & CmbUser.Text.ToString)
-                cWrite.WriteLine("EXPIMP_PASS:" & TxtPassWord.Text.ToString)
                 cWrite.WriteLine("EXPIMP_FILE:" & TxtEXPFile.Text.ToString)
                 cWrite.WriteLine("EXPIMP_CHKFULL:" & ChkFull.Checked.ToString)
                 cWrite.WriteLine("EXPIMP_CHKDIRECT:" & ChkDirect.Checked.ToString)

@@ -694,7 +694,7 @@ Public Class frmObject
                 dr.Dispose()
 
             Catch ex As Exception
-
+                max_len = -1
             End Try
 
         End If

@@ -220,7 +220,7 @@ Partial Public Class frmSQL
         If InStr(TxtSQL.Text, vbLf) = 0 Then
             sBuf(0) = TxtSQL.Text
         Else
-            sBuf = Split(TxtSQL.Text, vbLf)
+            sBuf = Split(Replace(TxtSQL.Text, vbCr, ""), vbLf)
         End If
         For i = 0 To UBound(sBuf)
             If i = 0 Then
@@ -248,7 +248,7 @@ Partial Public Class frmSQL
         If InStr(TxtSQL.Text, vbLf) = 0 Then
             sBuf(0) = TxtSQL.Text
         Else
-            sBuf = Split(TxtSQL.Text, vbLf)
+            sBuf = Split(Replace(TxtSQL.Text, vbCr, ""), vbLf)
         End If
         For i = 0 To UBound(sBuf)
             ' Each line is indented by one space and ends with CRLF.
@@ -652,10 +652,10 @@ L_DoubleClick_1:
         Dim strFormat As String = e.Column.DefaultCellStyle.Format
 
         If strFormat = pDATAGRIDVIEW_FORMAT_NUMBER Then
-            ' Numeric columns compare by value, so "10" sorts after "9"; the sign of the
-            ' difference gives the order. Other columns keep the grid's default text
-            ' comparison.
-            e.SortResult = (Val(e.CellValue1) - Val(e.CellValue2))
+            ' Numeric columns compare by value, so "10" sorts after "9". Math.Sign of the
+            ' difference gives the order, so a gap below 1 is not rounded to equal and a large
+            ' one does not overflow. Other columns keep the grid's default text comparison.
+            e.SortResult = Math.Sign(Val(e.CellValue1) - Val(e.CellValue2))
             e.Handled = True
         End If
 

@@ -248,8 +248,8 @@ EndSub0:
         Dim tsElapsed As New TimeSpan
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         ' For view dictionary queries, the longest view text in DBA_VIEWS sets
-        ' InitialLONGFetchSize for the LONG TEXT column. Any error here is ignored and the size
-        ' stays 0.
+        ' InitialLONGFetchSize for the LONG TEXT column. On an error the size is -1, which
+        ' fetches the whole LONG.
         If InStr(UCase(Sql), "_VIEWS") > 0 Then
             Try
                 objCmd.Connection = objConn
@@ -259,6 +259,7 @@ EndSub0:
                 objReader.Close()
                 objReader.Dispose()
             Catch ex As Exception
+                intLongSize = -1
             End Try
         End If
         If ChkEXPLAIN.Checked Then
@@ -476,7 +477,10 @@ EndSub0:
             zzzzzExecSql2SelectDataSet = basComm.eRetCode.ok
             If bolPutExplainPlan Then
                 If objGrid.ColumnCount > 0 Then
-                    objGrid.RowCount = objGrid.RowCount + 5
+                    ' The grid is bound to dtData, so the five note rows are added to the table.
+                    For intRow = 1 To 5
+                        dtData.Rows.Add()
+                    Next
                     objGrid.Item(0, objGrid.RowCount - 5).Value = "■実行計画は、下記の手順で処理"
                     objGrid.Item(0, objGrid.RowCount - 4).Value = "1.Select文の前方に、EXPLAIN PLAN FOR を付与"
                     objGrid.Item(0, objGrid.RowCount - 3).Value = "2.SQL文を実行"

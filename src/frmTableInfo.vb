@@ -1389,6 +1389,9 @@ Public Class frmTableInfo
         '接続の確立
         pRetVal = pOracleConnect(strMsg)
         If pRetVal = eRetCode.failed Then
+            Call pControlRedrawOn(objGrid)
+            Call pEnabledCommandBoutton(Me, True, False, True)
+            Cursor.Current = Cursors.Default
             Return False
         End If
 
@@ -1431,23 +1434,26 @@ Public Class frmTableInfo
             strSql &= "       Select "
             strSql &= "           i.table_name,i.COLUMN_NAME "
             strSql &= "           From DBA_IND_COLUMNS i"
-            strSql &= "           INNER JOIN USER_CONSTRAINTS  cc "
+            strSql &= "           INNER JOIN DBA_CONSTRAINTS  cc "
             strSql &= "           ON i.TABLE_OWNER = :p_owner "
+            strSql &= "           AND cc.OWNER = :p_owner "
             strSql &= "           AND i.table_name = cc.table_name "
             strSql &= "           AND i.INDEX_NAME = cc.CONSTRAINT_NAME "
             strSql &= "           Group by i.table_name,i.COLUMN_NAME "
             strSql &= "   ) i"
-            strSql &= "   ON c.TABLE_NAME = :p_owner "
+            strSql &= "   ON c.OWNER = :p_owner "
             strSql &= "   AND c.TABLE_NAME = i.TABLE_NAME "
             strSql &= "   AND c.COLUMN_NAME = i.COLUMN_NAME "
         End If
 
 
-        strSql &= " LEFT OUTER JOIN USER_COL_COMMENTS cc"
+        strSql &= " LEFT OUTER JOIN " & If(bolOwner, "DBA_COL_COMMENTS", "USER_COL_COMMENTS") & " cc"
         strSql &= "   ON  c.TABLE_NAME = cc.TABLE_NAME "
         strSql &= "   AND c.COLUMN_NAME = cc.COLUMN_NAME "
+        If bolOwner Then strSql &= "   AND c.OWNER = cc.OWNER "
 
         strSql &= " Where c.TABLE_NAME = :p_table "
+        If bolOwner Then strSql &= " And c.OWNER = :p_owner "
 
         strSql &= " Order by c.column_id"
 
@@ -1695,6 +1701,8 @@ Public Class frmTableInfo
         '接続の確立
         pRetVal = pOracleConnect(strMsg)
         If pRetVal = eRetCode.failed Then
+            Call pEnabledCommandBoutton(Me, True, False, True)
+            Cursor.Current = Cursors.Default
             Return False
         End If
 
@@ -1705,7 +1713,7 @@ Public Class frmTableInfo
                 .Connection = pOraConn
                 ' MAX(TEXT_LENGTH) over all views sizes the LONG fetch so the whole TEXT column
                 ' arrives with the row. If this query fails, for example without rights on
-                ' DBA_VIEWS, the error is ignored and intCount stays 0.
+                ' DBA_VIEWS, intCount becomes -1, which fetches the whole LONG.
                 .CommandText = "SELECT MAX(TEXT_LENGTH) AS MAXLEN FROM DBA_VIEWS"
                 dr = .ExecuteReader
                 If dr.Read Then
@@ -1716,6 +1724,7 @@ Public Class frmTableInfo
             End With
 
         Catch ex As Exception
+            intCount = -1
         End Try
 
 
@@ -2214,10 +2223,10 @@ Public Class frmTableInfo
 
             Dim gc As DataGridViewSelectedCellCollection = objGrid.SelectedCells
 
-            ' Marks the minfFd entry at each selected cell's row index; two cells in one row mark
-            ' it once.
+            ' Marks the minfFd entry of each selected cell's row, found by its load order (表示順),
+            ' so a sorted grid still marks the right column; two cells in one row mark it once.
             For ix = gc.Count - 1 To 0 Step -1
-                minfFd(gc(ix).RowIndex).bolSelect = True
+                minfFd(CInt(objGrid(mCOL_表示順, gc(ix).RowIndex).Value) - 1).bolSelect = True
             Next
         End If
         strSQL = "Select " & vbCrLf

@@ -247,14 +247,14 @@ Public Class FileJobsTests
         Assert.Equal({"DDLファイルを実行するbatファイルを作成します.", "バッチファイルの作成が終了しました."}, Answer(AddressOf f.CmdExecute.PerformClick))
         Dim bat() As String = File.ReadAllLines(Directory.GetFiles(mDir, "files_*.bat").Single(), SJIS)
         Dim copy As String = Path.Combine(mDir, "zTempFiles_", "0000_a.sql")
-        Assert.Equal({"CLS", "", "TIMEOUT 10", ""}, bat.Take(4))
-        Assert.Matches("^ SQLPLUS SCOTT/tiger@ORCL @""" & Regex.Escape(copy) & """ > """ & Regex.Escape(mDir) & "/log_\d{10}\.log""$", bat(4))
+        Assert.Equal({"CLS", "", "TIMEOUT 10", "", "SET /P ORAPASS=Password: ", ""}, bat.Take(6))
+        Assert.Matches("^ SQLPLUS SCOTT/%ORAPASS%@ORCL @""" & Regex.Escape(copy) & """ > """ & Regex.Escape(mDir) & "/log_\d{10}\.log""$", bat(6))
         Assert.Equal("create table t7_x (a number);" & vbCrLf & "exit", File.ReadAllText(copy, SJIS))
         If bolSub Then
-            Assert.EndsWith("0001_b.sql"" >> " & Split(bat(4), " > ")(1), bat(6))
+            Assert.EndsWith("0001_b.sql"" >> " & Split(bat(6), " > ")(1), bat(8))
             Assert.Equal("drop table t7_x;" & vbCrLf & "exit", File.ReadAllText(Path.Combine(mDir, "zTempFiles_", "0001_b.sql"), SJIS))
         End If
-        Assert.Equal(If(bolSub, 8, 6), bat.Length)
+        Assert.Equal(If(bolSub, 10, 8), bat.Length)
         f.Close()
     End Sub
 
@@ -279,6 +279,8 @@ Public Class FileJobsTests
         Assert.Contains("exp SCOTT/tiger@" & t.TxtConn.Text & " parfile=""" & dmp & ".txt""", File.ReadAllLines(dmp & ".bat", SJIS))
         Assert.Equal("file=" & dmp & vbCrLf & strMode, File.ReadAllText(dmp & ".txt", SJIS).TrimEnd())
         f.Close()
+        ' The settings kept for the next time hold no password.
+        Assert.DoesNotContain("tiger", File.ReadAllText(basFile.pAdd_PathFile(basFile.pGetPath2AppDataRoamingGalratecAppExeRoute(), "frmIMPEXP_setting.ini"), SJIS))
     End Sub
 
     ''' <summary>Help: the About box shows the version, Help gives its notice, exit asks first (No keeps the program).</summary>

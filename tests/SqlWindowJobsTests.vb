@@ -195,7 +195,7 @@ Public Class SqlWindowJobsTests
     <InlineData("objMenuPopUpCodeVB", " Sql = ""select *""|| Sql &= "" from T5_EMP""||")>
     <InlineData("objMenuPopUpCodePLSQL", " select *|| from T5_EMP||")>
     Public Sub ClipboardHelpersCopyTheSqlAsCode(menu As String, expected As String)
-        Dim f As frmSQL = OpenWindow("select *" & vbLf & "from T5_EMP")
+        Dim f As frmSQL = OpenWindow("select *" & vbCrLf & "from T5_EMP")
         f.objMenuPopup2.Items(menu).PerformClick()
         Assert.Equal(expected.Replace("||", vbCrLf), Clipboard.GetText())
         f.Close()

@@ -92,6 +92,9 @@ Public Class TableLogJobsTests
         Assert.Equal(owner <> "", Log(f).Contains("○:権限付与正常終了しました.LOG_T9_HT"))
         Assert.Equal(If(owner = "", 0, 4), Count("SELECT COUNT(*) FROM ALL_TAB_PRIVS WHERE TABLE_NAME = 'LOG_T9_HT' AND GRANTEE = 'SCOTT'"))
         Assert.Equal(14, Count("SELECT COUNT(*) FROM ALL_TAB_COLUMNS WHERE OWNER = '" & If(owner = "", "SCOTT", owner) & "' AND TABLE_NAME = 'LOG_T9_HT'"))
+        ' The history table itself is not offered as a table that lacks one.
+        f.CmdGetHisTablesNO.PerformClick()
+        Assert.DoesNotContain("LOG_T9_HT", f.LstTables.Items.Cast(Of String))
 
         f.CmdGetHisTablesOK.PerformClick()
         Pick(f, "T9_HT")
@@ -108,7 +111,10 @@ Public Class TableLogJobsTests
         Dim f = Open("SCOTT", "tiger", "T9_HG", "ID NUMBER(5), NAME VARCHAR2(10)")
         f.CmdGetHisTriggerNO.PerformClick()
         Pick(f, "T9_HG")
+        ' A listed table dropped meanwhile is logged as failed, not as made.
+        f.LstCreate.Items.Add("T9_HX")
         f.CmdCreateHisTrigger.PerformClick()
+        Assert.Matches("T9_HG を作成ました.\n×:作成失敗しました.T9_HX\n\t\S", Log(f))
         Assert.Contains("Select * From USER_ERRORS", TestDb.NewestSqlWindow().TxtSQL.Text)
         Assert.Equal("INSERT OR UPDATE OR DELETE", TestDb.Scalar("SELECT TRIGGERING_EVENT FROM USER_TRIGGERS WHERE TRIGGER_NAME = 'TRG_HIS_T9_HG' AND TABLE_NAME = 'T9_HG'"))
         Dim ddl As String = TestDb.Scalar("SELECT DBMS_METADATA.GET_DDL('TRIGGER', 'TRG_HIS_T9_HG') FROM DUAL")

@@ -209,7 +209,10 @@ Public Class TablesJobsTests
     ''' <summary>Granted tables, find and Ctrl+C.</summary>
     <Fact>
     Public Sub GrantedTablesFindAndCopy()
-        HistExec("DROP TABLE T4_H", "CREATE TABLE T4_H (ID NUMBER)", "GRANT SELECT ON T4_H TO SCOTT")
+        HistExec("DROP TABLE T4_H", "CREATE TABLE T4_H (ID NUMBER PRIMARY KEY)", "GRANT SELECT ON T4_H TO SCOTT")
+        ' A table of the same name in SCOTT's own schema does not mix into HIST's columns.
+        TestDb.Exec(True, "DROP TABLE T4_H")
+        TestDb.Exec(False, "CREATE TABLE T4_H (X NUMBER)")
         Dim t As frmTables = LogOn()
         t.ChkGrants.Checked = True
         t.CmdRefresh.PerformClick()
@@ -217,7 +220,10 @@ Public Class TablesJobsTests
         Assert.Contains(Items(t.LstTables), Function(s) s.StartsWith("HIST.T4_H ") AndAlso s.EndsWith(vbTab & "TABLE"))
         Dim ti As frmTableInfo = PickTable(t, "HIST.T4_H")
         HistExec("DROP TABLE T4_H")
+        TestDb.Exec(False, "DROP TABLE T4_H")
+        Assert.Equal(1, ti.objGrid.RowCount)
         Assert.Equal("ID", ti.objGrid(0, 0).Value)
+        Assert.Equal("○", ti.objGrid(1, 0).Value)
         Assert.Contains(Items(t.LstTables), Function(s) s.StartsWith(" T4_EMP "))
 
         t.TxtFind.Text = "t4_em"
@@ -280,6 +286,12 @@ Public Class TablesJobsTests
         Assert.NotSame(F.frmTableInfo, sub1)
         Assert.Equal(6, sub1.objGrid.RowCount)
         sub1.Close()
+
+        ' The connection is lost and cannot be made again: the window stays usable.
+        basOracleTool.pOraConn = Nothing : basOracle.pPass = "wrong"
+        Assert.False(ti.pORAGetTableName2ColumnInfo("T4_EMP"))
+        Assert.True(ti.CmdRefresh.Enabled)
+        Assert.Equal(Cursors.Default, Cursor.Current)
     End Sub
 
     ''' <summary>The SQL windows table info opens and the VB code it puts on the clipboard.</summary>
@@ -319,6 +331,12 @@ Public Class TablesJobsTests
         Assert.Contains("Sql &= "" ENAME = 'varchar2'""" & vbCrLf & "Sql &= "" Where EMPNO = number""", Clipboard.GetText())
         ti.objPopUpVBInSert.PerformClick()
         Assert.All(Split(Clipboard.GetText().TrimEnd(), vbCrLf), Sub(s) Assert.Matches("^Sql &?= ""[^""]*""(\t'\w+)?$", s))
+
+        ' Sorted by name, the grid rows are no longer in load order: the selection still names its own columns.
+        ti.objGrid.Sort(ti.objGrid.Columns(0), ComponentModel.ListSortDirection.Descending)
+        SelectRows(ti, "ENAME", "HIRED")
+        ti.CmdSQLWhereSelect.PerformClick()
+        Assert.Equal(cols & vbCrLf & "Where ENAME = varchar2" & vbCrLf & " And HIRED = date", LastSql())
     End Sub
 
     ''' <summary>Table and column comments written from table info come back after a refresh; the logical name goes to ZZ_TABLEINFO_, the list and kanri_table.txt.</summary>
